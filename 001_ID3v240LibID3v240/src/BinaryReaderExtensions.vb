@@ -15,7 +15,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the 10 first bytes of the ID3v2.4.0 tag byte array.
     ''' </summary>
-    Public Function ReadID3v2Header(ByVal _BinaryReader As BinaryReader) As MemoryStream
+    <Extension()> Public Function ReadID3v2Header(ByVal _BinaryReader As BinaryReader) As MemoryStream
 
         ' This array is replaced by the one ReadBytes returns. That array has 10 bytes only
         ' when 10 remain, and is shorter near the end of the stream. The same holds for every
@@ -36,7 +36,7 @@ Module BinaryReaderExtensions
     ''' Reads and converts the data in the 3 first bytes of an array.
     ''' Stream position is at 3 after the function executed.
     ''' </summary>
-    Public Function ReadID3v2OrFileIdentifier(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadID3v2OrFileIdentifier(ByVal _BinaryReader As BinaryReader) As String
 
         Dim bytes(2) As Byte
 
@@ -54,7 +54,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the first byte in the given array. It contains the major version number.
     ''' </summary>
-    Public Function ReadMajorVersion(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadMajorVersion(ByVal _BinaryReader As BinaryReader) As Byte
 
         Dim version As Byte
         ' Unlike ReadBytes, ReadByte throws EndOfStreamException when no byte remains.
@@ -66,7 +66,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Read the second byte in the given array. It contains the revision number.
     ''' </summary>
-    Public Function ReadRevisionNumber(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadRevisionNumber(ByVal _BinaryReader As BinaryReader) As Byte
 
         Dim _RevisionNumber As Byte
         _RevisionNumber = _BinaryReader.ReadByte()
@@ -78,7 +78,7 @@ Module BinaryReaderExtensions
     ''' Reads the 1 flag byte in the given array. "It contains flags that
     ''' describes how the complete tag is affected."
     ''' </summary>
-    Public Function ReadID3v2Flags(ByVal _BinaryReader As BinaryReader) As BitArray
+    <Extension()> Public Function ReadID3v2Flags(ByVal _BinaryReader As BinaryReader) As BitArray
 
         Dim bytes(0) As Byte
         bytes = _BinaryReader.ReadBytes(1)
@@ -93,7 +93,7 @@ Module BinaryReaderExtensions
     ''' Reads the size in the given array. It is a 4 byte 32 bit unsigned integer.
     ''' Remember that six bits are wasted on every such byte (missing bit no 8).
     ''' </summary>
-    Public Function ReadID3v2Size(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadID3v2Size(ByVal _BinaryReader As BinaryReader) As Integer
 
         Dim sizeBytes(3) As Byte
         sizeBytes = _BinaryReader.ReadBytes(4)
@@ -107,7 +107,7 @@ Module BinaryReaderExtensions
     ''' Reads everything in the ID3v2.4.0 tag after the header.
     ''' It is converted to a stream and returned.
     ''' </summary>
-    Public Function ReadID3v2Body(ByVal _BinaryReader As BinaryReader, ByVal _ID3v2Size As Integer) As MemoryStream
+    <Extension()> Public Function ReadID3v2Body(ByVal _BinaryReader As BinaryReader, ByVal _ID3v2Size As Integer) As MemoryStream
 
         ' When the stream ends first, ReadBytes returns fewer bytes than asked without
         ' throwing. The stream can then be shorter than the size given in the header. A
@@ -123,7 +123,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the value of the extended flags field in the ID3v2.4.0 tag.
     ''' </summary>
-    Public Function ReadExtendedHeaderSize(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadExtendedHeaderSize(ByVal _BinaryReader As BinaryReader) As Integer
 
         Dim sizeBytes(3) As Byte
         sizeBytes = _BinaryReader.ReadBytes(4)
@@ -136,7 +136,7 @@ Module BinaryReaderExtensions
     ''' Reads the value for the number of bytes of flags following.
     ''' Always 1 in ID3 v2.4.0 so it is obsolete.
     ''' </summary>
-    Public Function ReadNumberOfFlagBytes(ByVal _BinaryReader As BinaryReader)
+    <Extension()> Public Function ReadNumberOfFlagBytes(ByVal _BinaryReader As BinaryReader)
 
         ' No return type is declared, so the byte is returned boxed as Object.
         Dim bytes = CByte(_BinaryReader.ReadByte())
@@ -147,7 +147,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the extended flag field in the ID3v2.4.0 tag.
     ''' </summary>
-    Public Function ReadExtendedFlags(ByVal _BinaryReader As BinaryReader)
+    <Extension()> Public Function ReadExtendedFlags(ByVal _BinaryReader As BinaryReader)
 
         ' The byte is returned boxed as Object, as in ReadNumberOfFlagBytes.
         Dim flag = CByte(_BinaryReader.ReadByte())
@@ -158,7 +158,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the Frame ID of the frame header in the ID3v2.4.0 tag.
     ''' </summary>
-    Public Function ReadID3v2Identifier(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadID3v2Identifier(ByVal _BinaryReader As BinaryReader) As String
 
         Dim bytes(2) As Byte
         bytes = _BinaryReader.ReadBytes(3)
@@ -174,7 +174,7 @@ Module BinaryReaderExtensions
     ''' Takes the rest of the frame header after the FrameID
     ''' and returns a stream containing it.
     ''' </summary>
-    Public Function ReadFrameHeader(ByVal _BinaryReader As BinaryReader) As MemoryStream
+    <Extension()> Public Function ReadFrameHeader(ByVal _BinaryReader As BinaryReader) As MemoryStream
 
         Dim headerBytes(9) As Byte
         headerBytes = _BinaryReader.ReadBytes(10)
@@ -187,14 +187,14 @@ Module BinaryReaderExtensions
     ''' Reads the next four bytes as a string using ASCII.
     ''' Throws ReadFrameIDException if reading or checking fails.
     ''' </summary>
-    Public Function ReadFrameID(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadFrameID(ByVal _BinaryReader As BinaryReader) As String
 
         Dim idBytes(3) As Byte
         idBytes = _BinaryReader.ReadBytes(4)
         Dim idString As String = EncodingConvert(Encoding.ASCII, Encoding.Default, idBytes)
 
         'Use assert to check read value.
-        Dim regExpValidator As New Configuration.RegexStringValidator("[0-9A-Z]{4}")
+        Dim regExpValidator As New System.Configuration.RegexStringValidator("[0-9A-Z]{4}")
 
         Try
             ' Validate throws ArgumentException when the pattern does not match. Four zero
@@ -216,7 +216,7 @@ Module BinaryReaderExtensions
     ''' Reads the size of the frame as given in the frame header.
     ''' Returns an integer value.
     ''' </summary>
-    Public Function ReadSize(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadSize(ByVal _BinaryReader As BinaryReader) As Integer
 
         Dim sizeBytes(3) As Byte
         sizeBytes = _BinaryReader.ReadBytes(4)
@@ -230,7 +230,7 @@ Module BinaryReaderExtensions
     ''' Reads the two flag bytes of a tag frame: status and format flags.
     ''' Returns a BitArray combining the to bytes.
     ''' </summary>
-    Public Function ReadFlags(ByVal _BinaryReader As BinaryReader) As BitArray
+    <Extension()> Public Function ReadFlags(ByVal _BinaryReader As BinaryReader) As BitArray
 
         'Format of status and format flags relies on the byte order being 
         'high first. Byte flag1 is the first byte in order. The MSB in flag1
@@ -253,7 +253,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the field data as a byte array of given size.
     ''' </summary>
-    Public Function ReadField(ByVal _BinaryReader As BinaryReader, ByVal _Size As Integer) As MemoryStream
+    <Extension()> Public Function ReadField(ByVal _BinaryReader As BinaryReader, ByVal _Size As Integer) As MemoryStream
 
         ' As in ReadID3v2Body, the stream is shorter than _Size if the data ends early.
         Dim fieldBytes As Byte() = _BinaryReader.ReadBytes(_Size)
@@ -266,7 +266,7 @@ Module BinaryReaderExtensions
     ''' Reads an Owner Identifier string, terminated with
     ''' a null character. a "(null)"-character.
     ''' </summary>
-    Public Function ReadOwnerIdentifier(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadOwnerIdentifier(ByVal _BinaryReader As BinaryReader) As String
 
         Return ReadTextString(_BinaryReader)
 
@@ -276,7 +276,7 @@ Module BinaryReaderExtensions
     ''' Reads an Identifier byte array to the end of the stream.
     ''' Returns a byte array.
     ''' </summary>
-    Public Function ReadIdentifier(ByVal _BinaryReader As BinaryReader) As Byte()
+    <Extension()> Public Function ReadIdentifier(ByVal _BinaryReader As BinaryReader) As Byte()
 
         ' The 64-byte array is discarded. The result holds all remaining bytes, however many
         ' there are.
@@ -290,7 +290,7 @@ Module BinaryReaderExtensions
     ''' Reads a text encoding descriptor byte and returns
     ''' the corresponding TextEncodingDescriptionByte class element.
     ''' </summary>
-    Public Function ReadTextEncoding(ByVal _BinaryReader As BinaryReader) As TextEncodingDescriptionByte
+    <Extension()> Public Function ReadTextEncoding(ByVal _BinaryReader As BinaryReader) As TextEncodingDescriptionByte
 
         ' The cast does not check that the byte is a defined member, so any value from 0 to
         ' 255 is returned as it is. The same holds for the other enum reads below.
@@ -303,7 +303,7 @@ Module BinaryReaderExtensions
     ''' "Character string according to encoding, terminated
     ''' with $00 (00) or $00 00 (00 00)."
     ''' </summary>
-    Public Function ReadInformation(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
+    <Extension()> Public Function ReadInformation(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, _TextEncoding)
 
@@ -314,7 +314,7 @@ Module BinaryReaderExtensions
     ''' "Character string according to encoding, terminated
     ''' with $00 (00) or $00 00 (00 00)."
     ''' </summary>
-    Public Function ReadDescription(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
+    <Extension()> Public Function ReadDescription(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, _TextEncoding)
 
@@ -325,7 +325,7 @@ Module BinaryReaderExtensions
     ''' "Character string according to encoding, terminated
     ''' with $00 (00) or $00 00 (00 00)."
     ''' </summary>
-    Public Function ReadValue(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
+    <Extension()> Public Function ReadValue(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, _TextEncoding)
 
@@ -335,7 +335,7 @@ Module BinaryReaderExtensions
     ''' Reads a URL text string terminated by the "(null)"-symbol.
     ''' (Of ISO-8859-1 characters.)
     ''' </summary>
-    Public Function ReadURL(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadURL(ByVal _BinaryReader As BinaryReader) As String
 
         Return ReadTextString(_BinaryReader)
 
@@ -344,7 +344,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the CD TOC binary data.
     ''' </summary>
-    Public Function ReadCDTOC(ByVal _BinaryReader As BinaryReader) As Byte()
+    <Extension()> Public Function ReadCDTOC(ByVal _BinaryReader As BinaryReader) As Byte()
 
         Dim bytes As Byte()
         bytes = ReadToEnd(_BinaryReader)
@@ -355,7 +355,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the time stamp format converting it to the corresponding TimeStampFormat.
     ''' </summary>
-    Public Function ReadTimeStampFormat(ByVal _BinaryReader As BinaryReader) As TimeStampFormat
+    <Extension()> Public Function ReadTimeStampFormat(ByVal _BinaryReader As BinaryReader) As TimeStampFormat
 
         Return CType(_BinaryReader.ReadByte(), TimeStampFormat)
 
@@ -364,7 +364,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the type of event, converting it to TypeOfEvent.
     ''' </summary>
-    Public Function ReadTypeOfEvent(ByVal _BinaryReader As BinaryReader) As TypeOfEvent
+    <Extension()> Public Function ReadTypeOfEvent(ByVal _BinaryReader As BinaryReader) As TypeOfEvent
 
         Return CType(_BinaryReader.ReadByte(), TypeOfEvent)
 
@@ -373,7 +373,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the number of MPEG frames between reference.
     ''' </summary>
-    Public Function ReadMPEGFramesBetweenReference(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadMPEGFramesBetweenReference(ByVal _BinaryReader As BinaryReader) As Integer
 
         Return ReadInt16(_BinaryReader)
 
@@ -382,7 +382,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads number of bytes between reference.
     ''' </summary>
-    Public Function ReadBytesBetweenReference(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadBytesBetweenReference(ByVal _BinaryReader As BinaryReader) As Integer
 
         Return ReadInt24(_BinaryReader)
 
@@ -391,7 +391,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the number of milliseconds between reference.
     ''' </summary>
-    Public Function ReadMillisecondsBetweenReference(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadMillisecondsBetweenReference(ByVal _BinaryReader As BinaryReader) As Integer
 
         Return ReadInt24(_BinaryReader)
 
@@ -400,7 +400,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Read the number of bits for the BytesBetweenReference field.
     ''' </summary>
-    Public Function ReadBitsForBytesDeviation(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadBitsForBytesDeviation(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -409,7 +409,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Read the number of bits for the MillisecondsBetweenReference field.
     ''' </summary>
-    Public Function ReadBitsForMillisecondsDeviation(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadBitsForMillisecondsDeviation(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -418,7 +418,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Read unsynchronized bytes corresponding to one or two bytes each, with value 255 or above.
     ''' </summary>
-    Public Function ReadTempoData(ByVal _BinaryReader As BinaryReader) As Byte()
+    <Extension()> Public Function ReadTempoData(ByVal _BinaryReader As BinaryReader) As Byte()
 
         Return ReadToEnd(_BinaryReader)
 
@@ -427,7 +427,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads three bytes according to ISO-639-2.
     ''' </summary>
-    Public Function ReadLanguage(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadLanguage(ByVal _BinaryReader As BinaryReader) As String
 
         Dim bytes(2) As Byte
         bytes = _BinaryReader.ReadBytes(3)
@@ -440,7 +440,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the text content descriptor according to encoding, terminated with null character.
     ''' </summary>
-    Public Function ReadContentDescriptor(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
+    <Extension()> Public Function ReadContentDescriptor(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, _TextEncoding)
 
@@ -449,7 +449,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the actual lyrics or text according to encoding, terminated with a null character.
     ''' </summary>
-    Public Function ReadLyricsOrText(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
+    <Extension()> Public Function ReadLyricsOrText(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, _TextEncoding)
 
@@ -458,7 +458,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the content type.
     ''' </summary>
-    Public Function ReadContentType(ByVal _BinaryReader As BinaryReader) As ContentTypeEnum
+    <Extension()> Public Function ReadContentType(ByVal _BinaryReader As BinaryReader) As ContentTypeEnum
 
         Return CType(_BinaryReader.ReadByte(), ContentTypeEnum)
 
@@ -470,7 +470,7 @@ Module BinaryReaderExtensions
     ''' same number of "(null)"-symbols.
     ''' Used for a ShortContentDescrip and the LyreText or comment field.
     ''' </summary>
-    Public Function ReadShortContentDescrip_(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
+    <Extension()> Public Function ReadShortContentDescrip_(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, _TextEncoding)
 
@@ -479,7 +479,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the actual text up to the end of the array.
     ''' </summary>
-    Public Function ReadTheActualText(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
+    <Extension()> Public Function ReadTheActualText(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, _TextEncoding)
 
@@ -488,7 +488,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the identification text.
     ''' </summary>
-    Public Function ReadIdentification(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadIdentification(ByVal _BinaryReader As BinaryReader) As String
 
         Return ReadTextString(_BinaryReader)
 
@@ -497,7 +497,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the the type of channel converting it to TypeOfChannel.
     ''' </summary>
-    Public Function ReadTypeOfChannel(ByVal _BinaryReader As BinaryReader) As TypeOfChannel
+    <Extension()> Public Function ReadTypeOfChannel(ByVal _BinaryReader As BinaryReader) As TypeOfChannel
 
         Return CType(_BinaryReader.ReadByte(), TypeOfChannel)
 
@@ -506,7 +506,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the volume adjustment.
     ''' </summary>
-    Public Function ReadVolumeAdjustment(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadVolumeAdjustment(ByVal _BinaryReader As BinaryReader) As Integer
 
         Return ReadInt16(_BinaryReader)
 
@@ -515,7 +515,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the value of the field represzenting the bits in the peak volume byte.
     ''' </summary>
-    Public Function ReadBitsRepresentingPeak(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadBitsRepresentingPeak(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -524,7 +524,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the interpolation method.
     ''' </summary>
-    Public Function ReadInterpolationMethod(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadInterpolationMethod(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -533,7 +533,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the frequency in this band.
     ''' </summary>
-    Public Function ReadFrequency(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadFrequency(ByVal _BinaryReader As BinaryReader) As Integer
 
         Return ReadInt16(_BinaryReader)
 
@@ -542,7 +542,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the reverb left value.
     ''' </summary>
-    Public Function ReadReverbLeft(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadReverbLeft(ByVal _BinaryReader As BinaryReader) As Integer
 
         Return ReadInt16(_BinaryReader)
 
@@ -551,7 +551,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the reverb right value.
     ''' </summary>
-    Public Function ReadReverbRight(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadReverbRight(ByVal _BinaryReader As BinaryReader) As Integer
 
         Return ReadInt16(_BinaryReader)
 
@@ -560,7 +560,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Read the reverb bounces left value.
     ''' </summary>
-    Public Function ReadReverbBouncesLeft(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadReverbBouncesLeft(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -569,7 +569,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the reverb bounces right value.
     ''' </summary>
-    Public Function ReadReverbBouncesRight(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadReverbBouncesRight(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -578,7 +578,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the reverb feedback left to left value.
     ''' </summary>
-    Public Function ReadReverbFeedbackLeftToLeft(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadReverbFeedbackLeftToLeft(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -587,7 +587,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the reverb feedback left to right value.
     ''' </summary>
-    Public Function ReadReverbFeedbackLeftToRight(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadReverbFeedbackLeftToRight(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -596,7 +596,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the reverb feedback right to right value.
     ''' </summary>
-    Public Function ReadReverbFeedbackRightToRight(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadReverbFeedbackRightToRight(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -605,7 +605,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the reverb feedback right to left value.
     ''' </summary>
-    Public Function ReadReverbFeedbackRightToLeft(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadReverbFeedbackRightToLeft(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -614,7 +614,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the premix left to right value.
     ''' </summary>
-    Public Function ReadPremixLeftToRight(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadPremixLeftToRight(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -623,7 +623,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the premix right to left value.
     ''' </summary>
-    Public Function ReadPremixRightToLeft(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadPremixRightToLeft(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -632,7 +632,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the mimetype used, termianted with a null character.
     ''' </summary>
-    Public Function ReadMIMEType(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadMIMEType(ByVal _BinaryReader As BinaryReader) As String
 
         Return ReadTextString(_BinaryReader)
 
@@ -641,7 +641,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads one byte as a PictureType. Undefined values pass through unchecked.
     ''' </summary>
-    Public Function ReadPictureType(ByVal _BinaryReader As BinaryReader) As PictureType
+    <Extension()> Public Function ReadPictureType(ByVal _BinaryReader As BinaryReader) As PictureType
 
         Return CType(_BinaryReader.ReadByte(), PictureType)
 
@@ -653,7 +653,7 @@ Module BinaryReaderExtensions
     ''' <param name="_BinaryReader">BinaryReader to use.</param>
     ''' <returns>The images as an Image-object.</returns>
     ''' <remarks></remarks>
-    Public Function ReadPictureData(ByVal _BinaryReader As BinaryReader) As Image
+    <Extension()> Public Function ReadPictureData(ByVal _BinaryReader As BinaryReader) As Image
 
         'Getting all the remaining bytes as the image data.
         Dim _BytesOfImage = ReadToEnd(_BinaryReader)
@@ -667,7 +667,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the filename.
     ''' </summary>
-    Public Function ReadFilename(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
+    <Extension()> Public Function ReadFilename(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, _TextEncoding)
 
@@ -677,7 +677,7 @@ Module BinaryReaderExtensions
     ''' Reads the content description which is a byte array terminated
     ''' by a "(null)"-symbol.
     ''' </summary>
-    Public Function ReadContentDescription(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
+    <Extension()> Public Function ReadContentDescription(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, _TextEncoding)
 
@@ -686,7 +686,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the encapsulated object.
     ''' </summary>
-    Public Function ReadEncapsulatedObject(ByVal _BinaryReader As BinaryReader) As Byte()
+    <Extension()> Public Function ReadEncapsulatedObject(ByVal _BinaryReader As BinaryReader) As Byte()
 
         Dim encapsulatedObject = ReadToEnd(_BinaryReader)
         Return encapsulatedObject
@@ -696,7 +696,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the email to user.
     ''' </summary>
-    Public Function ReadEmailToUser(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadEmailToUser(ByVal _BinaryReader As BinaryReader) As String
 
         ' No encoding byte is taken. The text is always read as ISO-8859-1, up to a single
         ' zero byte.
@@ -707,7 +707,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the rating.
     ''' </summary>
-    Public Function ReadRating(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadRating(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -719,7 +719,7 @@ Module BinaryReaderExtensions
     ''' <param name="_BinaryReader">BinaryReader to use.</param>
     ''' <returns>The BufferSize converted from 24 bit to a 32 bit integer.</returns>
     ''' <remarks></remarks>
-    Public Function ReadBufferSize(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadBufferSize(ByVal _BinaryReader As BinaryReader) As Integer
 
         Return ReadInt24(_BinaryReader)
 
@@ -731,7 +731,7 @@ Module BinaryReaderExtensions
     ''' <param name="_BinaryReader">BinaryReader to use.</param>
     ''' <returns>A Byte containig the value of the embedded info flag.</returns>
     ''' <remarks>Using a byte to be architecture independent.</remarks>
-    Public Function ReadEmbeddedInfoFlag(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadEmbeddedInfoFlag(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -744,7 +744,7 @@ Module BinaryReaderExtensions
     ''' <param name="_BinaryReader">BinaryReader to use.</param>
     ''' <returns>The offset to the next ID3 tag.</returns>
     ''' <remarks></remarks>
-    Public Function ReadOffsetToNextTag(ByVal _BinaryReader As BinaryReader) As Long
+    <Extension()> Public Function ReadOffsetToNextTag(ByVal _BinaryReader As BinaryReader) As Long
 
         ' This is an unsigned 32-bit value, so it is never negative.
         Return ReadInt32(_BinaryReader)
@@ -754,7 +754,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the preview start.
     ''' </summary>
-    Public Function ReadPreviewStart(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadPreviewStart(ByVal _BinaryReader As BinaryReader) As Integer
 
         Return _BinaryReader.ReadUInt16()
 
@@ -763,7 +763,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the preview length.
     ''' </summary>
-    Public Function ReadPreviewLength(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadPreviewLength(ByVal _BinaryReader As BinaryReader) As Integer
 
         Return _BinaryReader.ReadUInt16()
 
@@ -772,7 +772,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the Encryption Info byte array to end of stream.
     ''' </summary>
-    Public Function ReadEncryptionInfo(ByVal _BinaryReader As BinaryReader) As Byte()
+    <Extension()> Public Function ReadEncryptionInfo(ByVal _BinaryReader As BinaryReader) As Byte()
 
         Return ReadToEnd(_BinaryReader)
 
@@ -783,7 +783,7 @@ Module BinaryReaderExtensions
     ''' Relative Volume Adjustment Frame.
     ''' Converts them using ASCII.
     ''' </summary>
-    Public Function ReadFrameIdentifier(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadFrameIdentifier(ByVal _BinaryReader As BinaryReader) As String
 
         Dim bytes(3) As Byte
         bytes = _BinaryReader.ReadBytes(4)
@@ -796,7 +796,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the identifier and the additional data.
     ''' </summary>
-    Public Function ReadIDAndAdditionalData(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadIDAndAdditionalData(ByVal _BinaryReader As BinaryReader) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, TextEncodingDescriptionByte.ISO_8859_1)
 
@@ -805,7 +805,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the Price Paid string.
     ''' </summary>
-    Public Function ReadPricePaid(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadPricePaid(ByVal _BinaryReader As BinaryReader) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, TextEncodingDescriptionByte.ISO_8859_1)
 
@@ -814,7 +814,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the date of purchase in the format YYYYMMDD.
     ''' </summary>
-    Public Function ReadDateOfPurch_(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadDateOfPurch_(ByVal _BinaryReader As BinaryReader) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, TextEncodingDescriptionByte.ISO_8859_1)
 
@@ -823,7 +823,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the seller string according to encoding and terminating with a "(null)"-symbol.
     ''' </summary>
-    Public Function ReadSeller(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
+    <Extension()> Public Function ReadSeller(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, _TextEncoding)
 
@@ -833,7 +833,7 @@ Module BinaryReaderExtensions
     ''' Reads the price string as ISO-8859-1 characters and terminated with
     ''' the nullcharachter.
     ''' </summary>
-    Public Function ReadPriceString(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadPriceString(ByVal _BinaryReader As BinaryReader) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, TextEncodingDescriptionByte.ISO_8859_1)
 
@@ -842,7 +842,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the valid until string as ISO-8859-1 characters.
     ''' </summary>
-    Public Function ReadValidUntil(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadValidUntil(ByVal _BinaryReader As BinaryReader) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, TextEncodingDescriptionByte.ISO_8859_1)
 
@@ -851,7 +851,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the contact URL byte array.
     ''' </summary>
-    Public Function ReadContactURL(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadContactURL(ByVal _BinaryReader As BinaryReader) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, TextEncodingDescriptionByte.ISO_8859_1)
 
@@ -860,7 +860,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the received as and converts it to a ReceiveAs.
     ''' </summary>
-    Public Function ReadReceivedAs(ByVal _BinaryReader As BinaryReader) As ReceivedAs
+    <Extension()> Public Function ReadReceivedAs(ByVal _BinaryReader As BinaryReader) As ReceivedAs
 
         Return CType(_BinaryReader.ReadByte(), ReceivedAs)
 
@@ -869,7 +869,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the name of seller string.
     ''' </summary>
-    Public Function ReadNameOfSeller(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
+    <Extension()> Public Function ReadNameOfSeller(ByVal _BinaryReader As BinaryReader, ByVal _TextEncoding As TextEncodingDescriptionByte) As String
 
         Return ReadTextStringAccordingToEncoding(_BinaryReader, _TextEncoding)
 
@@ -878,7 +878,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the picture MIME type terminated with "(null)"-character.
     ''' </summary>
-    Public Function ReadPictureMIMEType(ByVal _BinaryReader As BinaryReader) As String
+    <Extension()> Public Function ReadPictureMIMEType(ByVal _BinaryReader As BinaryReader) As String
 
         Return ReadTextString(_BinaryReader)
 
@@ -887,7 +887,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the SellerLogo byte array of the ID3v2.4.0 tag.
     ''' </summary>
-    Public Function ReadSellerLogo(ByVal _BinaryReader As BinaryReader) As Byte()
+    <Extension()> Public Function ReadSellerLogo(ByVal _BinaryReader As BinaryReader) As Byte()
 
         Dim bytes As Byte()
         bytes = ReadToEnd(_BinaryReader)
@@ -898,7 +898,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the Method symbol byte (one byte).
     ''' </summary>
-    Public Function ReadMethodSymbol(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadMethodSymbol(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -907,7 +907,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the Encryption data byte array.
     ''' </summary>
-    Public Function ReadEncryptionData(ByVal _BinaryReader As BinaryReader) As Byte()
+    <Extension()> Public Function ReadEncryptionData(ByVal _BinaryReader As BinaryReader) As Byte()
 
         Dim bytes As Byte()
         bytes = ReadToEnd(_BinaryReader)
@@ -918,7 +918,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the Group Symbol byte of the ID3v2.4.0 tag Group symbol field.
     ''' </summary>
-    Public Function ReadGroupSymbol(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadGroupSymbol(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -927,7 +927,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the group-dependent byte array.
     ''' </summary>
-    Public Function ReadGroupDependentData(ByVal _BinaryReader As BinaryReader) As Byte()
+    <Extension()> Public Function ReadGroupDependentData(ByVal _BinaryReader As BinaryReader) As Byte()
 
         Dim bytes As Byte()
         bytes = ReadToEnd(_BinaryReader)
@@ -938,7 +938,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the Private Data array.
     ''' </summary>
-    Public Function ReadThePrivateData(ByVal _BinaryReader As BinaryReader) As Byte()
+    <Extension()> Public Function ReadThePrivateData(ByVal _BinaryReader As BinaryReader) As Byte()
 
         Dim bytes As Byte()
         bytes = ReadToEnd(_BinaryReader)
@@ -949,7 +949,7 @@ Module BinaryReaderExtensions
     ''' <summary>
     ''' Reads the Signature byte array to end of stream.
     ''' </summary>
-    Public Function ReadSignature(ByVal _BinaryReader As BinaryReader) As Byte()
+    <Extension()> Public Function ReadSignature(ByVal _BinaryReader As BinaryReader) As Byte()
 
         Dim bytes As Byte()
         bytes = ReadToEnd(_BinaryReader)
@@ -963,7 +963,7 @@ Module BinaryReaderExtensions
     ''' <param name="_BinaryReader">BinaryReader to use.</param>
     ''' <returns>The offset to next ID3 tag in bytes.</returns>
     ''' <remarks></remarks>
-    Public Function ReadMinimumOffsetToNextTag(ByVal _BinaryReader As BinaryReader) As Long
+    <Extension()> Public Function ReadMinimumOffsetToNextTag(ByVal _BinaryReader As BinaryReader) As Long
 
         Dim bytes(3) As Byte
         bytes = _BinaryReader.ReadBytes(4)
@@ -981,7 +981,7 @@ Module BinaryReaderExtensions
     ''' <param name="_BinaryReader">BinaryReader to use.</param>
     ''' <returns>The indexed start converted from 4 byts (32 bits) to a 64 bit integer.</returns>
     ''' <remarks></remarks>
-    Public Function ReadIndexedDataStart(ByVal _BinaryReader As BinaryReader) As Long
+    <Extension()> Public Function ReadIndexedDataStart(ByVal _BinaryReader As BinaryReader) As Long
 
         Return ReadInt32(_BinaryReader)
 
@@ -993,7 +993,7 @@ Module BinaryReaderExtensions
     ''' <param name="_BinaryReader">BinaryReader to use.</param>
     ''' <returns>The indexed data length as Long.</returns>
     ''' <remarks></remarks>
-    Public Function ReadIndexedDataLength(ByVal _BinaryReader As BinaryReader) As Long
+    <Extension()> Public Function ReadIndexedDataLength(ByVal _BinaryReader As BinaryReader) As Long
 
         Return ReadInt32(_BinaryReader)
 
@@ -1005,7 +1005,7 @@ Module BinaryReaderExtensions
     ''' <param name="_BinaryReader">BinaryReader to use.</param>
     ''' <returns>The number of index points represented by the two bytes.</returns>
     ''' <remarks></remarks>
-    Public Function ReadNumberOfIndexPoints(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadNumberOfIndexPoints(ByVal _BinaryReader As BinaryReader) As Integer
 
         Return ReadInt16(_BinaryReader)
 
@@ -1018,7 +1018,7 @@ Module BinaryReaderExtensions
     ''' <param name="_BinaryReader">BinaryReader to use.</param>
     ''' <returns>Byte containing the value of the bits per index point field.</returns>
     ''' <remarks></remarks>
-    Public Function ReadBitsPerIndexPoint(ByVal _BinaryReader As BinaryReader) As Byte
+    <Extension()> Public Function ReadBitsPerIndexPoint(ByVal _BinaryReader As BinaryReader) As Byte
 
         Return _BinaryReader.ReadByte()
 
@@ -1030,7 +1030,7 @@ Module BinaryReaderExtensions
     ''' <param name="_BinaryReader">BinaryReader() to use.</param>
     ''' <returns>The next tag field.</returns>
     ''' <remarks></remarks>
-    Public Function ReadField(ByVal _BinaryReader As BinaryReader) As Byte()
+    <Extension()> Public Function ReadField(ByVal _BinaryReader As BinaryReader) As Byte()
 
         ' Unlike the overload that takes a size, this one reads everything left.
         Return ReadToEnd(_BinaryReader)
@@ -1043,7 +1043,7 @@ Module BinaryReaderExtensions
     ''' <param name="_BinaryReader">BinaryReader() to use.</param>
     ''' <returns>The number of bytes to the end of the stream.</returns>
     ''' <remarks></remarks>
-    Public Function ReadPadding(ByVal _BinaryReader As BinaryReader) As Integer
+    <Extension()> Public Function ReadPadding(ByVal _BinaryReader As BinaryReader) As Integer
 
         Dim position = _BinaryReader.BaseStream
         ' This only measures. The stream position does not move, so the padding bytes are
@@ -1058,7 +1058,7 @@ Module BinaryReaderExtensions
     ''' <param name="_BinaryReader">BinaryRader to use.</param>
     ''' <returns>A MemoryStream containing the remaining bytes of the _BinaryReader.</returns>
     ''' <remarks></remarks>
-    Public Function ReadAudioData(ByVal _BinaryReader As BinaryReader) As MemoryStream
+    <Extension()> Public Function ReadAudioData(ByVal _BinaryReader As BinaryReader) As MemoryStream
 
         'Getting the data as a byte array.
         Dim bytes() As Byte
@@ -1136,41 +1136,16 @@ Module BinaryReaderExtensions
                 Return Encoding.GetEncoding("iso-8859-1").GetString(bytes.ToArray())
             Case TextEncodingDescriptionByte.UTF_16
                 ' These two bytes are taken as the byte order mark and skipped without being
-                ' checked. Decoding below is always little-endian. If fewer than two bytes
-                ' remain, ReadBytes returns what there is without throwing, and the first
-                ' ReadByte then ends the string as empty.
+                ' checked. Decoding below is always little-endian.
                 _BinaryReader.ReadBytes(2)
-                Dim tempByte As Byte 'Temporary Byte().
-                Dim zeroFlag As Boolean = False 'Flag to indicate if a zero byte has been read.
-                Try
-                    tempByte = _BinaryReader.ReadByte()
-                    ' Reading stops at the first two zero bytes in a row, wherever they fall
-                    ' in the text. A single zero is held back by zeroFlag until the next byte
-                    ' shows it is not part of the terminator. Neither terminator byte is kept.
-                    While Not (zeroFlag And tempByte = 0)
-                        If zeroFlag Then
-                            If tempByte <> 0 Then
-                                bytes.Add(0)
-                                bytes.Add(tempByte)
-                                zeroFlag = False
-                            End If
-                        Else
-                            If tempByte = 0 Then
-                                zeroFlag = True
-                            Else
-                                bytes.Add(tempByte)
-                            End If
-                        End If
-                        tempByte = _BinaryReader.ReadByte()
-                    End While
-                Catch ex As EndOfStreamException
-                    'Catch if the array has been read and a terminating char is missing!
-                    If zeroFlag Then
-                        ' The stream ended right after a zero, so that held-back zero belongs
-                        ' to the text and is put back.
-                        bytes.Add(0)
-                    End If
-                End Try
+                ' The text is read two bytes, one code unit, at a time, and ends at the first
+                ' code unit $00 00 or at the end of the stream. A zero byte inside a code unit,
+                ' as in "A" = $41 00, is part of the text. The terminator is not kept.
+                Dim codeUnit As Byte() = _BinaryReader.ReadBytes(2)
+                While codeUnit.Length = 2 AndAlso Not (codeUnit(0) = 0 And codeUnit(1) = 0)
+                    bytes.AddRange(codeUnit)
+                    codeUnit = _BinaryReader.ReadBytes(2)
+                End While
 
                 Return System.Text.Encoding.Unicode.GetString(bytes.ToArray())
             Case TextEncodingDescriptionByte.UTF_16BE

@@ -1,5 +1,23 @@
 Imports ID3v240Lib.ID3v240.Enumerations
 
+''' <summary>
+''' The frames of a tag, in file order. Each frame added knows this collection, so its Remove
+''' takes it out.
+''' </summary>
+Public Class ID3v2Frames
+    Inherits ObjectModel.Collection(Of ID3v2Frame)
+
+    Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As ID3v2Frame)
+        MyBase.InsertItem(index, item)
+        item._ID3v2Frames = Me
+    End Sub
+
+    Protected Overrides Sub RemoveItem(ByVal index As Integer)
+        Me(index)._ID3v2Frames = Nothing
+        MyBase.RemoveItem(index)
+    End Sub
+
+End Class
 
 'exceptions
 #Region "ID3v2 exception"
