@@ -705,6 +705,19 @@ Module BinaryReaderExtensions
     End Function
 
     ''' <summary>
+    ''' Reads the counter: big-endian, to the end of the array, at least four bytes.
+    ''' </summary>
+    <Extension()> Public Function ReadCounter(ByVal _BinaryReader As BinaryReader) As Long
+
+        Dim counter As Long = 0
+        For Each counterByte In ReadToEnd(_BinaryReader)
+            counter = counter * 256 + counterByte
+        Next
+        Return counter
+
+    End Function
+
+    ''' <summary>
     ''' Reads the rating.
     ''' </summary>
     <Extension()> Public Function ReadRating(ByVal _BinaryReader As BinaryReader) As Byte
@@ -756,7 +769,7 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadPreviewStart(ByVal _BinaryReader As BinaryReader) As Integer
 
-        Return _BinaryReader.ReadUInt16()
+        Return ReadInt16(_BinaryReader)
 
     End Function
 
@@ -765,7 +778,7 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadPreviewLength(ByVal _BinaryReader As BinaryReader) As Integer
 
-        Return _BinaryReader.ReadUInt16()
+        Return ReadInt16(_BinaryReader)
 
     End Function
 

@@ -274,8 +274,14 @@ Friend Module BinaryWriterExtensions
 		_BinaryWriter.Write(_EncapsulatedObject)
 	End Sub
 
-	<Extension()> Public Sub WriteCounter(ByVal _BinaryWriter As BinaryWriter)
-
+	<Extension()> Public Sub WriteCounter(ByVal _BinaryWriter As BinaryWriter, ByVal _Counter As Long)
+		' Big-endian, without leading zero bytes but at least four bytes long.
+		Dim _CounterBytes As New List(Of Byte)(BitConverter.GetBytes(_Counter))
+		_CounterBytes.Reverse()
+		While _CounterBytes.Count > 4 AndAlso _CounterBytes(0) = 0
+			_CounterBytes.RemoveAt(0)
+		End While
+		_BinaryWriter.Write(_CounterBytes.ToArray)
 	End Sub
 
 	<Extension()> Public Sub WriteEmailToUser(ByVal _BinaryWriter As BinaryWriter, ByVal _EmailToUser As String)
@@ -308,7 +314,8 @@ Friend Module BinaryWriterExtensions
 	End Sub
 
 	<Extension()> Public Sub WriteFrameIdentifier(ByVal _BinaryWriter As BinaryWriter, ByVal _FrameIdentifier As String)
-
+		' Four ASCII characters, as a frame ID.
+		WriteFrameID(_BinaryWriter, _FrameIdentifier)
 	End Sub
 	<Extension()> Public Sub WriteIDAndAdditionalData(ByVal _BinaryWriter As BinaryWriter, ByVal _IDAndAdditionalData As String)
 		WriteTextString(_BinaryWriter, _IDAndAdditionalData)
@@ -416,8 +423,9 @@ Friend Module BinaryWriterExtensions
 		_BinaryWriter.Write(_PaddingArray)
 	End Sub
 	<Extension()> Public Sub WriteAudioData(ByVal _BinaryWriter As BinaryWriter, ByVal _AudioData As Stream)
-		' The buffer is sized to the full stream length, so the stream must be at its start
-		' when this runs. An empty stream gives a zero-length buffer and writes nothing.
+		' The whole stream is written from its start, wherever an earlier write left it. An
+		' empty stream gives a zero-length buffer and writes nothing.
+		_AudioData.Position = 0
 		Dim _AudioDataBytes(CInt(_AudioData.Length - 1)) As Byte
 		_AudioData.Read(_AudioDataBytes, 0, CInt(_AudioData.Length))
 		_BinaryWriter.Write(_AudioDataBytes)

@@ -146,6 +146,8 @@ Friend Class UserDefinedTextInformationFrameOperation
         Dim BinaryWriter As New BinaryWriter(MemoryStream)
 
         BinaryWriter.WriteTextEncoding(UserDefinedTextInformationFrame.TextEncoding)
+        BinaryWriter.WriteDescription(UserDefinedTextInformationFrame.TextEncoding, UserDefinedTextInformationFrame.Description)
+        BinaryWriter.WriteValue(UserDefinedTextInformationFrame.TextEncoding, UserDefinedTextInformationFrame.Value)
 
         ' The stream comes back positioned after the last byte written. A caller reading from
         ' it has to seek to 0 first, while ToArray ignores the position.
@@ -425,9 +427,10 @@ Friend Class SynchronisedLyricsOrTextOperation
         Dim BinaryReader As New IO.BinaryReader(_Stream)
         Dim SynchronisedLyricsOrText As SynchronisedLyricsOrText = Me.ID3v2Frame
 
-        Dim TextEncoding As TextEncodingDescriptionByte = BinaryReader.ReadTextEncoding()        'Exceptionally reading text encoding and time stamp format first to be able to read content descriptor
+        ' The layout is encoding, language, time stamp format, content type, then the content
+        ' descriptor in that encoding.
+        Dim TextEncoding As TextEncodingDescriptionByte = BinaryReader.ReadTextEncoding()
 
-        SynchronisedLyricsOrText.TimeStampFormat = BinaryReader.ReadTimeStampFormat
         SynchronisedLyricsOrText.TextEncoding = TextEncoding
         SynchronisedLyricsOrText.Language = BinaryReader.ReadLanguage()
         SynchronisedLyricsOrText.TimeStampFormat = BinaryReader.ReadTimeStampFormat()
@@ -442,7 +445,6 @@ Friend Class SynchronisedLyricsOrTextOperation
 
         Dim MemoryStream As New MemoryStream
         Dim BinaryWriter As New BinaryWriter(MemoryStream)
-        BinaryWriter.WriteTimeStampFormat(SynchronisedLyricsOrText.TimeStampFormat)
 
         Dim TextEncodingDescriptionByte As TextEncodingDescriptionByte = SynchronisedLyricsOrText.TextEncoding
         BinaryWriter.WriteTextEncoding(TextEncodingDescriptionByte)
@@ -514,7 +516,7 @@ Friend Class ReverbOperation
 
         Reverb.ReverbLeft = BinaryReader.ReadReverbLeft
         Reverb.ReverbRight = BinaryReader.ReadReverbRight
-        Reverb.ReverbBouncesLeft = BinaryReader.ReadReverbRight
+        Reverb.ReverbBouncesLeft = BinaryReader.ReadReverbBouncesLeft
         Reverb.ReverbBouncesRight = BinaryReader.ReadReverbBouncesRight
         Reverb.ReverbFeedbackLeftToLeft = BinaryReader.ReadReverbFeedbackLeftToLeft
         Reverb.ReverbFeedbackLeftToRight = BinaryReader.ReadReverbFeedbackLeftToRight
@@ -653,6 +655,8 @@ Friend Class PlayCounterOperation
         Dim BinaryReader As New IO.BinaryReader(_Stream)
         Dim PlayCounter As PlayCounter = Me.ID3v2Frame
 
+        PlayCounter.Counter = BinaryReader.ReadCounter
+
         Return PlayCounter
     End Function
 
@@ -661,6 +665,8 @@ Friend Class PlayCounterOperation
 
         Dim MemoryStream As New MemoryStream
         Dim BinaryWriter As New BinaryWriter(MemoryStream)
+
+        BinaryWriter.WriteCounter(PlayCounter.Counter)
 
         Return MemoryStream
     End Function

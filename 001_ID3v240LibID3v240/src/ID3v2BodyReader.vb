@@ -36,6 +36,8 @@ Friend Class ID3v2BodyReader
                 _FrameHeader = _FrameHeaderReader.Read()
             Catch ex As ReadFrameIDException
                 'If the string is not a FrameID, then the rest of the file is padding.
+                'The would-be header is given back, so padding and footer start where it did.
+                _BinaryReader.BaseStream.Seek(-_MemoryStream.Length, IO.SeekOrigin.Current)
                 Exit While
             End Try
 

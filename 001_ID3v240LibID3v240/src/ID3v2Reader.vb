@@ -11,7 +11,7 @@ Public Class ID3v2Reader
 
     ''' <summary>
     ''' Reads from the stream's current position: a 10-byte header, then ID3v2Size bytes of tag
-    ''' body, then everything after that as audio data.
+    ''' body, then the 10-byte footer if the flags say so, then everything after that as audio data.
     ''' </summary>
     Public Overridable Function Read() As ID3v2
         Dim binaryReader As New IO.BinaryReader(_Stream)
@@ -31,7 +31,8 @@ Public Class ID3v2Reader
         ' A footer and padding are treated as exclusive. PaddingSize stays 0 when a footer is
         ' present.
         If _Header.IsFooterPresent = True Then
-            Footer = _ID3v2BodyReader.ReadID3v2Footer()
+            ' The footer follows the body, outside ID3v2Size.
+            Footer = New ID3v2BodyReader(binaryReader.ReadBytes(10)).ReadID3v2Footer()
         Else
             PaddingSize = _ID3v2BodyReader.ReadPadding()
         End If

@@ -23,7 +23,12 @@ Public Class ID3v2Writer
         ' written.
         Dim memoryStream As New IO.MemoryStream()
         Dim memoryBinaryWriter As New IO.BinaryWriter(memoryStream)
-        Dim b As Boolean = _ID3v2.IsExtendedHeader
+        ' The extended header leads the body: synchsafe size, number of flag bytes, flags.
+        If _ID3v2.IsExtendedHeader = True Then
+            memoryBinaryWriter.WriteSize(_ID3v2.ExtendedHeader.ExtendedHeaderSize)
+            memoryBinaryWriter.Write(_ID3v2.ExtendedHeader.NumberOfFlagBytes)
+            memoryBinaryWriter.Write(_ID3v2.ExtendedHeader.ExtendedFlags)
+        End If
         For Each _ID3v2Frame In _ID3v2.ID3v2Frames
             ' Each frame gets a new operation chosen by its FrameID. Unknown IDs still get one
             ' from the factory.
@@ -31,10 +36,12 @@ Public Class ID3v2Writer
             Dim _MemoryStream As IO.MemoryStream = _ID3v2FrameOperation.WriteID3v2Frame(_ID3v2Frame)
             memoryBinaryWriter.WriteID3v2Frame(_MemoryStream)
         Next
-        If _ID3v2.IsFooterPresent = True Then
-        Else
+        ' A tag with a footer has no padding; the footer follows the body.
+        If _ID3v2.IsFooterPresent = False Then
             memoryBinaryWriter.WritePadding(_ID3v2.Padding)
         End If
+        ' The size counts the extended header, the frames and the padding, not the footer.
+        _ID3v2.ID3v2Size = CInt(memoryStream.Length)
 
         ' Truncates the output before writing, so the stream must be writable and seekable.
         ' Earlier content is lost unless it is carried in AudioData.
@@ -45,6 +52,14 @@ Public Class ID3v2Writer
         binaryWriter.WriteID3v2Flags(_ID3v2.ID3v2Flags)
         binaryWriter.WriteID3v2Size(_ID3v2.ID3v2Size)
         binaryWriter.WriteID3v2Body(memoryStream)
+        ' The footer is the header again, with the identifier "3DI".
+        If _ID3v2.IsFooterPresent = True Then
+            binaryWriter.WriteID3v2OrFileIdentifier("3DI")
+            binaryWriter.WriteMajorVersion(_ID3v2.MajorVersion)
+            binaryWriter.WriteRevisionNumber(_ID3v2.RevisionNumber)
+            binaryWriter.WriteID3v2Flags(_ID3v2.ID3v2Flags)
+            binaryWriter.WriteID3v2Size(_ID3v2.ID3v2Size)
+        End If
         binaryWriter.WriteAudioData(_ID3v2.AudioData)
     End Sub
 
