@@ -130,6 +130,8 @@ Public Class Form1
                     MessageBox.Show(ex2.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End Try
             End Try
+            'ファイルストリームを閉じる(タグと音声はメモリに読み込み済み)
+            _FileStream.Close()
         End If
     End Sub
 
@@ -174,6 +176,8 @@ Public Class Form1
                     'ID3v2ライブラリの書き込み
                     _ID3v240Writer.Write(_ID3v240)
             End Select
+            'ファイルストリームを閉じる
+            _FileStream.Close()
             'ノードの表示名を変更
             _RootNode.Name = _FileInfo.FullName
             _RootNode.Text = _FileInfo.Name
@@ -191,6 +195,9 @@ Public Class Form1
         Dim _RootNode As TreeNode = TreeNodeExtensions.RootNode(TreeView1.SelectedNode)
         'ノードの削除
         _RootNode.Remove()
+        ' Mono keeps a removed node as SelectedNode, so one that is no longer in the tree is
+        ' unselected here.
+        If TreeView1.SelectedNode IsNot Nothing AndAlso TreeView1.SelectedNode.TreeView Is Nothing Then TreeView1.SelectedNode = Nothing
         'データのクリア
         If TreeView1.SelectedNode Is Nothing Then PropertyGrid1.SelectedObject = Nothing
     End Sub
