@@ -140,6 +140,36 @@ Public Class Form1
         Dim _RootNode As TreeNode = TreeNodeExtensions.RootNode(TreeView1.SelectedNode)
         'ファイル情報の取得
         Dim _FileInfo As FileInfo = _RootNode.Tag
+        '上書き保存(名前はそのまま)
+        WriteID3v2(_RootNode.Nodes(0), _FileInfo)
+    End Sub
+
+    ''' <summary>
+    ''' Writes the tag of the ID3v2 node to the file, with the writer of the tag's library, and closes
+    ''' the file. Save and Save As both write through here.
+    ''' </summary>
+    Private Sub WriteID3v2(ByVal _ID3v2Node As TreeNode, ByVal _FileInfo As FileInfo)
+        'ファイルストリームの作成
+        Dim _FileStream As FileStream = New FileStream(_FileInfo.FullName, FileMode.Create)
+        ' The writer is chosen by the full type name of the tag node's Tag, so renaming either
+        ' library's namespace or class stops that version from matching. The target file is
+        ' created before this check.
+        Select Case _ID3v2Node.Tag.GetType.ToString
+            Case "ID3v2Lib.ID3v2_30.ID3v2"
+                'ID3v2ライブラリの作成
+                Dim _ID3v230Writer As ID3v2Lib.ID3v2_30.ID3v2Writer = New ID3v2Lib.ID3v2_30.ID3v2Writer(_FileStream)
+                Dim _ID3v230 As ID3v2Lib.ID3v2_30.ID3v2 = _ID3v2Node.Tag
+                'ID3v2ライブラリの書き込み
+                _ID3v230Writer.Write(_ID3v230)
+            Case "ID3v240Lib.ID3v240.ID3v2"
+                'ID3v2ライブラリの作成
+                Dim _ID3v240Writer As ID3v240Lib.ID3v240.ID3v2Writer = New ID3v240Lib.ID3v240.ID3v2Writer(_FileStream)
+                Dim _ID3v240 As ID3v240Lib.ID3v240.ID3v2 = _ID3v2Node.Tag
+                'ID3v2ライブラリの書き込み
+                _ID3v240Writer.Write(_ID3v240)
+        End Select
+        'ファイルストリームを閉じる
+        _FileStream.Close()
     End Sub
 
     Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaveAsToolStripMenuItem.Click
@@ -157,27 +187,8 @@ Public Class Form1
         If _SaveDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             'ファイル情報の作成
             _FileInfo = New FileInfo(_SaveDialog.FileName)
-            'ファイルストリームの作成
-            Dim _FileStream As FileStream = New FileStream(_FileInfo.FullName, FileMode.Create)
-            ' The writer is chosen by the full type name of the tag node's Tag, so renaming either
-            ' library's namespace or class stops that version from matching. The target file is
-            ' created before this check.
-            Select Case _ID3v2Node.Tag.GetType.ToString
-                Case "ID3v2Lib.ID3v2_30.ID3v2"
-                    'ID3v2ライブラリの作成
-                    Dim _ID3v230Writer As ID3v2Lib.ID3v2_30.ID3v2Writer = New ID3v2Lib.ID3v2_30.ID3v2Writer(_FileStream)
-                    Dim _ID3v230 As ID3v2Lib.ID3v2_30.ID3v2 = _ID3v2Node.Tag
-                    'ID3v2ライブラリの書き込み
-                    _ID3v230Writer.Write(_ID3v230)
-                Case "ID3v240Lib.ID3v240.ID3v2"
-                    'ID3v2ライブラリの作成
-                    Dim _ID3v240Writer As ID3v240Lib.ID3v240.ID3v2Writer = New ID3v240Lib.ID3v240.ID3v2Writer(_FileStream)
-                    Dim _ID3v240 As ID3v240Lib.ID3v240.ID3v2 = _ID3v2Node.Tag
-                    'ID3v2ライブラリの書き込み
-                    _ID3v240Writer.Write(_ID3v240)
-            End Select
-            'ファイルストリームを閉じる
-            _FileStream.Close()
+            '書き込み
+            WriteID3v2(_ID3v2Node, _FileInfo)
             'ノードの表示名を変更
             _RootNode.Name = _FileInfo.FullName
             _RootNode.Text = _FileInfo.Name
@@ -261,24 +272,26 @@ Public Class Form1
     End Sub
 
     Private Sub AddToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddToolStripMenuItem.Click
-        ' The dialog mode follows the library of the selected frame. If neither check matches,
-        ' Form2.Mode keeps whatever value it already had.
-        If True = TreeView1.SelectedNode.Tag.GetType.IsSubclassOf(GetType(ID3v2Lib.ID3v2_30.ID3v2Frame)) Then
+        ' The dialog mode follows the library of the selected frame or frames collection. If
+        ' neither check matches, Form2.Mode keeps whatever value it already had.
+        Dim _IsFramesNode As Boolean = TypeOf TreeView1.SelectedNode.Tag Is ID3v2Lib.ID3v2_30.ID3v2Frames OrElse TypeOf TreeView1.SelectedNode.Tag Is ID3v240Lib.ID3v240.ID3v2Frames
+        If True = TreeView1.SelectedNode.Tag.GetType.IsSubclassOf(GetType(ID3v2Lib.ID3v2_30.ID3v2Frame)) OrElse TypeOf TreeView1.SelectedNode.Tag Is ID3v2Lib.ID3v2_30.ID3v2Frames Then
             Form2.Mode = Form2.DialogMode.ID3v230
-        ElseIf True = TreeView1.SelectedNode.Tag.GetType.IsSubclassOf(GetType(ID3v240Lib.ID3v240.ID3v2Frame)) Then
+        ElseIf True = TreeView1.SelectedNode.Tag.GetType.IsSubclassOf(GetType(ID3v240Lib.ID3v240.ID3v2Frame)) OrElse TypeOf TreeView1.SelectedNode.Tag Is ID3v240Lib.ID3v240.ID3v2Frames Then
             Form2.Mode = Form2.DialogMode.ID3v240
         End If
         ' The new frame goes directly after the selected one in both the tree and the frames
         ' collection, so node order and collection order stay aligned. For example, if the
-        ' selected frame is at index 2 in each, the new one goes to index 3 in each.
+        ' selected frame is at index 2 in each, the new one goes to index 3 in each. With the
+        ' frames node selected, it goes first into that node and its collection.
         If Form2.ShowDialog = Windows.Forms.DialogResult.OK Then
             If Not Form2.TreeNode Is Nothing Then
                 'Index
-                Dim _Index As Integer = TreeView1.SelectedNode.Index + 1
+                Dim _Index As Integer = If(_IsFramesNode, 0, TreeView1.SelectedNode.Index + 1)
                 'Spring node
                 Dim _SpringNode As TreeNode = Form2.TreeNode
                 'Parent nodes
-                Dim _ParentNode As TreeNode = TreeView1.SelectedNode.Parent
+                Dim _ParentNode As TreeNode = If(_IsFramesNode, TreeView1.SelectedNode, TreeView1.SelectedNode.Parent)
                 '追加
                 _ParentNode.Nodes.Insert(_Index, _SpringNode)
                 Select Case Form2.Mode
@@ -289,7 +302,7 @@ Public Class Form1
                         'Frames collection
                         Dim _ID3v230FramesCollection As ID3v2Lib.ID3v2_30.ID3v2Frames = _ParentNode.Tag
                         'Frames collection index
-                        _ID3v230FramesIndex = _ID3v230FramesCollection.IndexOf(TreeView1.SelectedNode.Tag) + 1
+                        _ID3v230FramesIndex = If(_IsFramesNode, 0, _ID3v230FramesCollection.IndexOf(TreeView1.SelectedNode.Tag) + 1)
                         'Spring node
                         Dim _ID3v230Frame As ID3v2Lib.ID3v2_30.ID3v2Frame = _SpringNode.Tag
                         'Framesに新しいノードを挿入
@@ -301,7 +314,7 @@ Public Class Form1
                         'Frames collection
                         Dim _ID3v240FramesCollection As ID3v240Lib.ID3v240.ID3v2Frames = _ParentNode.Tag
                         'Frames collection index
-                        _ID3v240FramesIndex = _ID3v240FramesCollection.IndexOf(TreeView1.SelectedNode.Tag) + 1
+                        _ID3v240FramesIndex = If(_IsFramesNode, 0, _ID3v240FramesCollection.IndexOf(TreeView1.SelectedNode.Tag) + 1)
                         'Spring node
                         Dim _ID3v240Frame As ID3v240Lib.ID3v240.ID3v2Frame = _SpringNode.Tag
                         'Framesに新しいノードを挿入

@@ -31,12 +31,7 @@ Public Class Form2
         Me.InitializeComponent()
 
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
-        Select Case _Mode
-            Case DialogMode.ID3v230
-                Me.InitID3v230()
-            Case DialogMode.ID3v240
-                Me.InitID3v240()
-        End Select
+        Me.Mode = _Mode
 
     End Sub
 
@@ -254,8 +249,8 @@ Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' Selects the layout used when a selection is turned into a frame. Assigning it does not
-    ''' rebuild the tree, which is filled only in the constructor.
+    ''' Selects the layout used when a selection is turned into a frame. Assigning it fills the
+    ''' tree anew with that layout and drops the result of an earlier selection.
     ''' </summary>
     Public Property Mode() As DialogMode
         Get
@@ -263,6 +258,14 @@ Public Class Form2
         End Get
         Set(ByVal Value As DialogMode)
             _Mode = Value
+            Me.TreeView1.Nodes.Clear()
+            _TreeNode = Nothing
+            Select Case _Mode
+                Case DialogMode.ID3v230
+                    Me.InitID3v230()
+                Case DialogMode.ID3v240
+                    Me.InitID3v240()
+            End Select
         End Set
     End Property
 

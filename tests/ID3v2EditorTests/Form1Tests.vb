@@ -87,4 +87,79 @@ Public Class Form1Tests
         Assert.Equal({True, True}, states(Window.EditToolStripMenuItem))
     End Sub
 
+    <Fact>
+    Public Sub SaveWritesTheEditedTagBackToTheSameFile()
+        Dim audio = File.ReadAllBytes(Path).Skip(10 + ID3v2.ID3v2Size).ToArray()
+        DirectCast(ID3v2.ID3v2Frames(0), TitleOrSongnameOrContentDescription).Information = "New title"
+        Selects(FramesNode.Nodes(1))
+
+        Window.SaveToolStripMenuItem.PerformClick()
+        Dim saved = File.ReadAllBytes(Path)
+        Window.SaveToolStripMenuItem.PerformClick()
+
+        Assert.Equal(saved, File.ReadAllBytes(Path))
+        Dim again = Read(saved)
+        Assert.Equal("New title", DirectCast(again.ID3v2Frames(0), TitleOrSongnameOrContentDescription).Information)
+        Assert.Equal(audio, DirectCast(again.AudioData, MemoryStream).ToArray())
+        Assert.Equal(IO.Path.GetFileName(Path), FileNode.Text)
+    End Sub
+
+    ''' <summary>Runs Edit > Add, answering the dialog with the node of the given text, or Cancel.</summary>
+    Private Function Add(ByVal choice As String) As String()
+        Dim dialog = ID3v2Editor.My.MyProject.Forms.Form2
+        Dim offered As String() = Nothing
+        Dim answer As EventHandler =
+            Sub()
+                If Not dialog.Visible Then Return
+                Dim nodes = dialog.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(n.Nodes.Cast(Of TreeNode))).ToList()
+                offered = nodes.Select(Function(n) n.Text).ToArray()
+                If choice Is Nothing Then
+                    dialog.Button2.PerformClick()
+                Else
+                    dialog.TreeView1.SelectedNode = nodes.First(Function(n) n.Text = choice)
+                    dialog.Button1.PerformClick()
+                End If
+            End Sub
+        AddHandler dialog.VisibleChanged, answer
+        Window.AddToolStripMenuItem.PerformClick()
+        RemoveHandler dialog.VisibleChanged, answer
+        Return offered
+    End Function
+
+    <Fact>
+    Public Sub AddOnTheFramesNodePutsTheFrameFirstInThatNodeAndTagAndItSaves()
+        Selects(FramesNode)
+
+        Add("Comments")
+
+        Dim comment = Assert.IsType(Of Comments)(FramesNode.Nodes(0).Tag)
+        Assert.Same(comment, ID3v2.ID3v2Frames(0))
+        Assert.Same(FramesNode.Nodes(0), Window.TreeView1.SelectedNode)
+        comment.Language = "eng"
+        comment.ShortContentDescrip_ = ""
+        comment.TheActualText = "Added"
+        Window.SaveToolStripMenuItem.PerformClick()
+        Assert.Equal("Added", DirectCast(Read(File.ReadAllBytes(Path)).ID3v2Frames(0), Comments).TheActualText)
+    End Sub
+
+    <Fact>
+    Public Sub AddOnAFrameOffersTheNamesOfItsVersionAndPutsTheFrameAfterIt()
+        Selects(FramesNode.Nodes(0))
+        Dim offered240 = Add("Mood")
+        Assert.Contains("Mood", offered240)
+        Assert.IsType(Of Mood)(FramesNode.Nodes(1).Tag)
+        Assert.Same(FramesNode.Nodes(1).Tag, ID3v2.ID3v2Frames(1))
+
+        Dim tag230 = New ID3v2Lib.ID3v2_30.ID3v2Reader(New MemoryStream(Tag(3, 0, Frame("TIT2", Join({0}, Latin1("Title"), {0})), {}))).Read()
+        Dim addTreeNode = GetType(Form1).GetMethod("AddTreeNode", BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {GetType(FileInfo), tag230.GetType()}, Nothing)
+        Dim fileNode230 = DirectCast(addTreeNode.Invoke(Window, {New FileInfo(Path & "3"), tag230}), TreeNode)
+        Selects(fileNode230.Nodes(0).Nodes(0).Nodes(0))
+        Dim offered230 = Add("Year")
+        Assert.DoesNotContain("Mood", offered230)
+        Assert.Equal("TYER", Assert.IsType(Of ID3v2Lib.ID3v2_30.Year)(tag230.ID3v2Frames(1)).FrameID)
+
+        Add(Nothing)
+        Assert.Equal(2, tag230.ID3v2Frames.Count)
+    End Sub
+
 End Class
