@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class WriterTests
 
     Private ReadOnly Audio As Byte() = {&HFF, &HFB, &H90, &H64, 0, 1, 2}

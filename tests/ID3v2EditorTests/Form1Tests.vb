@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports ID3v2Editor
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
