@@ -1123,7 +1123,7 @@ Module BinaryReaderExtensions
     ''' <param name="_BinaryReader">BinaryReader to use.</param>
     ''' <param name="_TextEncoding">Encoding to use for reading the string.</param>
     ''' <returns>A string according to the encoding.</returns>
-    ''' <remarks>Returns Nothing for UTF-16BE and unknown encodings.</remarks>
+    ''' <remarks>Returns Nothing for unknown encodings.</remarks>
     Private Function ReadTextStringAccordingToEncoding(ByVal _BinaryReader As BinaryReader, _
                                                             ByVal _TextEncoding As TextEncodingDescriptionByte) As String
 
@@ -1147,10 +1147,11 @@ Module BinaryReaderExtensions
                 ' lost or replaced. The zero terminator is consumed but is not part of the
                 ' result.
                 Return Encoding.GetEncoding("iso-8859-1").GetString(bytes.ToArray())
-            Case TextEncodingDescriptionByte.UTF_16
-                ' These two bytes are taken as the byte order mark and skipped without being
-                ' checked. Decoding below is always little-endian.
-                _BinaryReader.ReadBytes(2)
+            Case TextEncodingDescriptionByte.UTF_16, TextEncodingDescriptionByte.UTF_16BE
+                ' For UTF-16 these two bytes are taken as the byte order mark and skipped without
+                ' being checked, and the text is decoded little-endian. UTF-16BE has no byte
+                ' order mark and is decoded big-endian.
+                If _TextEncoding = TextEncodingDescriptionByte.UTF_16 Then _BinaryReader.ReadBytes(2)
                 ' The text is read two bytes, one code unit, at a time, and ends at the first
                 ' code unit $00 00 or at the end of the stream. A zero byte inside a code unit,
                 ' as in "A" = $41 00, is part of the text. The terminator is not kept.
@@ -1160,11 +1161,8 @@ Module BinaryReaderExtensions
                     codeUnit = _BinaryReader.ReadBytes(2)
                 End While
 
+                If _TextEncoding = TextEncodingDescriptionByte.UTF_16BE Then Return Encoding.BigEndianUnicode.GetString(bytes.ToArray())
                 Return System.Text.Encoding.Unicode.GetString(bytes.ToArray())
-            Case TextEncodingDescriptionByte.UTF_16BE
-                ' Returns Nothing without consuming any bytes, so the reader stays at the
-                ' start of the string. Callers get Nothing here, not an empty string.
-                Return Nothing
             Case TextEncodingDescriptionByte.UTF_8
                 Try
                     Dim tempByte As Byte = _BinaryReader.ReadByte() 'Temporary Byte().
@@ -1179,8 +1177,8 @@ Module BinaryReaderExtensions
                 ' is enough as the terminator.
                 Return Encoding.UTF8.GetString(bytes.ToArray())
             Case Else
-                ' The same happens for any encoding byte outside the known values. Such bytes
-                ' can arrive here because ReadTextEncoding casts without checking.
+                ' An encoding byte outside the known values reads nothing and gives Nothing. Such
+                ' bytes can arrive here because ReadTextEncoding casts without checking.
                 Return Nothing
         End Select
 

@@ -466,13 +466,15 @@ Friend Module BinaryWriterExtensions
 				' still writes that terminator.
 				_StringBytesWithTerminationList.Add(CType(0, Byte))
 				_StringBytes = _StringBytesWithTerminationList.ToArray
-			Case TextEncodingDescriptionByte.UTF_16
-				Dim _Destination As Encoding = System.Text.Encoding.Unicode
+			Case TextEncodingDescriptionByte.UTF_16, TextEncodingDescriptionByte.UTF_16BE
+				Dim _Destination As Encoding = If(_TextEncoding = TextEncodingDescriptionByte.UTF_16, System.Text.Encoding.Unicode, System.Text.Encoding.BigEndianUnicode)
 				Dim _StringBytesWithTerminationList As New List(Of Byte)
 				' FF FE is the byte order mark for little-endian UTF-16, which is the order
-				' Encoding.Unicode produces.
-				_StringBytesWithTerminationList.Add(CType(255, Byte))
-				_StringBytesWithTerminationList.Add(CType(254, Byte))
+				' Encoding.Unicode produces. UTF-16BE is written big-endian with no byte order mark.
+				If _TextEncoding = TextEncodingDescriptionByte.UTF_16 Then
+					_StringBytesWithTerminationList.Add(CType(255, Byte))
+					_StringBytesWithTerminationList.Add(CType(254, Byte))
+				End If
 				_StringBytesWithTerminationList.AddRange(System.Text.Encoding.Convert(_Source, _Destination, _Source.GetBytes(_String)))
 				' UTF-16 text ends with two zero bytes, so the terminator is one whole code
 				' unit.

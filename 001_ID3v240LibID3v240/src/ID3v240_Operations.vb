@@ -687,9 +687,10 @@ Friend Class PopularimeterOperation
         Dim Popularimeter As Popularimeter = Me.ID3v2Frame
 
         ' This frame has no encoding byte. The email field is read with no encoding argument,
-        ' then the rating follows.
+        ' then the rating follows, and the counter if the frame holds one.
         Popularimeter.EmailToUser = BinaryReader.ReadEmailToUser
         Popularimeter.Rating = BinaryReader.ReadRating
+        If _Stream.Position < _Stream.Length Then Popularimeter.Counter = BinaryReader.ReadCounter
 
         Return Popularimeter
     End Function
@@ -699,9 +700,10 @@ Friend Class PopularimeterOperation
         Dim MemoryStream As New MemoryStream
         Dim BinaryWriter As New BinaryWriter(MemoryStream)
 
-        ' The write order mirrors ReadField: email first, then rating.
+        ' The write order mirrors ReadField: email first, then rating, then the counter if set.
         BinaryWriter.WriteEmailToUser(Popularimeter.EmailToUser)
         BinaryWriter.WriteRating(Popularimeter.Rating)
+        If Popularimeter.Counter IsNot Nothing Then BinaryWriter.WriteCounter(Popularimeter.Counter)
 
         Return MemoryStream
     End Function

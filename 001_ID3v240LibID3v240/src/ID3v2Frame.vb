@@ -104,6 +104,18 @@ Public MustInherit Class ID3v2Frame
 		End Set
 	End Property
 
+	''' <summary>Unsynchronisation.</summary>
+	Private _IsUnsynchronisation As Boolean
+	''' <summary>Unsynchronisation.</summary>
+	Public Property IsUnsynchronisation As Boolean
+		Get
+			Return _IsUnsynchronisation
+		End Get
+		Set(ByVal value As Boolean)
+			_IsUnsynchronisation = value
+		End Set
+	End Property
+
 	''' <summary>Data length indicator.</summary>
 	Private _IsDataLengthIndicator As Boolean
 	''' <summary>Data length indicator.</summary>

@@ -26,19 +26,19 @@ Friend MustInherit Class ID3v2FrameOperation
     End Property
 
     ''' <summary>
-    ''' Copies the size and flag bits from a parsed header into the held frame. The bit indexes here
-    ''' must match WriteFrameHeader so that flags round-trip.
+    ''' Copies the size and flag bits from a parsed header into the held frame. The bit indexes are
+    ''' those ReadFlags gives (status byte 0 to 7, format byte 8 to 15) and must match WriteFrameHeader.
     ''' </summary>
     Public Sub SetFrameHeader(ByVal _FrameHeader As FrameHeader)
         _ID3v2Frame.Size = _FrameHeader.Size
-        _ID3v2Frame.IsTagAlterPreservation = _FrameHeader.Flags(14)
-        _ID3v2Frame.IsFileAlterPreservation = _FrameHeader.Flags(13)
-        _ID3v2Frame.IsReadOnly = _FrameHeader.Flags(12)
-        _ID3v2Frame.IsGroupingIdentity = _FrameHeader.Flags(6)
-        _ID3v2Frame.IsCompression = _FrameHeader.Flags(3)
-        _ID3v2Frame.IsEncryption = _FrameHeader.Flags(2)
-        _ID3v2Frame.IsEncryption = _FrameHeader.Flags(1)
-        _ID3v2Frame.IsDataLengthIndicator = _FrameHeader.Flags(0)
+        _ID3v2Frame.IsTagAlterPreservation = _FrameHeader.Flags(6)
+        _ID3v2Frame.IsFileAlterPreservation = _FrameHeader.Flags(5)
+        _ID3v2Frame.IsReadOnly = _FrameHeader.Flags(4)
+        _ID3v2Frame.IsGroupingIdentity = _FrameHeader.Flags(14)
+        _ID3v2Frame.IsCompression = _FrameHeader.Flags(11)
+        _ID3v2Frame.IsEncryption = _FrameHeader.Flags(10)
+        _ID3v2Frame.IsUnsynchronisation = _FrameHeader.Flags(9)
+        _ID3v2Frame.IsDataLengthIndicator = _FrameHeader.Flags(8)
     End Sub
 
     Private Function WriteFrameHeader(ByVal _ID3v2Frame As ID3v2Frame) As IO.MemoryStream
@@ -48,14 +48,14 @@ Friend MustInherit Class ID3v2FrameOperation
         _BinaryWriter.WriteSize(_ID3v2Frame.Size)
         ' Sixteen bits make two flag bytes. Bits not assigned below stay False.
         Dim _Flags As New BitArray(16)
-        _Flags(14) = _ID3v2Frame.IsTagAlterPreservation
-        _Flags(13) = _ID3v2Frame.IsFileAlterPreservation
-        _Flags(12) = _ID3v2Frame.IsReadOnly
-        _Flags(6) = _ID3v2Frame.IsGroupingIdentity
-        _Flags(3) = _ID3v2Frame.IsCompression
-        _Flags(2) = _ID3v2Frame.IsEncryption
-        _Flags(1) = _ID3v2Frame.IsEncryption
-        _Flags(0) = _ID3v2Frame.IsDataLengthIndicator
+        _Flags(6) = _ID3v2Frame.IsTagAlterPreservation
+        _Flags(5) = _ID3v2Frame.IsFileAlterPreservation
+        _Flags(4) = _ID3v2Frame.IsReadOnly
+        _Flags(14) = _ID3v2Frame.IsGroupingIdentity
+        _Flags(11) = _ID3v2Frame.IsCompression
+        _Flags(10) = _ID3v2Frame.IsEncryption
+        _Flags(9) = _ID3v2Frame.IsUnsynchronisation
+        _Flags(8) = _ID3v2Frame.IsDataLengthIndicator
         _BinaryWriter.WriteFlags(_Flags)
         Return _MemoryStream
     End Function

@@ -17,7 +17,12 @@ Public Module TagBytes
 
     ''' <summary>A frame: ID, synchsafe size, two clear flag bytes, body.</summary>
     Public Function Frame(ByVal frameID As String, ByVal body As Byte()) As Byte()
-        Return Join(Latin1(frameID), Synchsafe(body.Length), {0, 0}, body)
+        Return FlaggedFrame(frameID, {0, 0}, body)
+    End Function
+
+    ''' <summary>A frame with its status and format flag bytes.</summary>
+    Public Function FlaggedFrame(ByVal frameID As String, ByVal flags As Byte(), ByVal body As Byte()) As Byte()
+        Return Join(Latin1(frameID), Synchsafe(body.Length), flags, body)
     End Function
 
     ''' <summary>A tag: the 10-byte header with the body's size, the body, then the audio.</summary>

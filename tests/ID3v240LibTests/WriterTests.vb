@@ -92,6 +92,7 @@ Public Class WriterTests
     <InlineData(TextEncodingDescriptionByte.ISO_8859_1)>
     <InlineData(TextEncodingDescriptionByte.UTF_16)>
     <InlineData(TextEncodingDescriptionByte.UTF_8)>
+    <InlineData(TextEncodingDescriptionByte.UTF_16BE)>
     Public Sub TextWrittenInEachEncodingReadsBackEqual(ByVal encoding As TextEncodingDescriptionByte)
         Dim original As New ID3v2(New MemoryStream(Audio))
         Dim comment As New Comments With {.TextEncoding = encoding, .Language = "fra", .ShortContentDescrip_ = "Café", .TheActualText = "À bientôt"}
@@ -117,6 +118,26 @@ Public Class WriterTests
         Assert.Equal(ContentTypeEnum.IsLyrics, lyrics.ContentType)
         Assert.Equal("Verse", lyrics.ContentDescriptor)
         Assert.Equal(4294967297L, DirectCast(frames(1), PlayCounter).Counter)
+    End Sub
+
+    <Fact>
+    Public Sub FrameFlagsPopularimeterCountersAndBigEndianTextBuiltByteByByteReadRightAndWriteBackTheSameBytes()
+        Dim original = Tag(4, 0, Join(
+            FlaggedFrame("TIT2", {&H40, 0}, Join({0}, Latin1("Kept"), {0})),
+            FlaggedFrame("TPE1", {&H10, &H2}, Join({0}, Latin1("Fixed"), {0})),
+            Frame("POPM", Join(Latin1("a@b.c"), {0, 200, 0, 0, 0, 7})),
+            Frame("POPM", Join(Latin1("d@e.f"), {0, 100})),
+            Frame("TIT3", Join({2}, Text.Encoding.BigEndianUnicode.GetBytes("Big end"), {0, 0}))), Audio)
+
+        Dim parsed = Read(original)
+
+        Dim frames = parsed.ID3v2Frames
+        Assert.Equal({True, False, False, False}, {frames(0).IsTagAlterPreservation, frames(0).IsFileAlterPreservation, frames(0).IsReadOnly, frames(0).IsGroupingIdentity})
+        Assert.Equal({True, True, False, False}, {frames(1).IsReadOnly, frames(1).IsUnsynchronisation, frames(1).IsEncryption, frames(1).IsTagAlterPreservation})
+        Assert.Equal({CObj(CByte(200)), 7L}, {DirectCast(frames(2), Popularimeter).Rating, DirectCast(frames(2), Popularimeter).Counter})
+        Assert.Null(DirectCast(frames(3), Popularimeter).Counter)
+        Assert.Equal("Big end", DirectCast(frames(4), SubtitleOrDescriptionRefinement).Information)
+        Assert.Equal(original, Write(parsed))
     End Sub
 
 End Class
