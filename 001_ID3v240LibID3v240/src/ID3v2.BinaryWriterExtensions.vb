@@ -457,6 +457,8 @@ Friend Module BinaryWriterExtensions
 		' Every branch first takes the string's bytes in the system default code page and then
 		' converts those bytes to the target encoding.
 		Dim _Source As Encoding = Encoding.Default
+		' A text field that was never set is written as empty text.
+		If _String Is Nothing Then _String = String.Empty
 		Select Case _TextEncoding
 			Case TextEncodingDescriptionByte.ISO_8859_1
 				Dim _Destination As Encoding = System.Text.Encoding.GetEncoding("iso-8859-1")

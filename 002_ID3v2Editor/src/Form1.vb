@@ -145,32 +145,37 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Writes the tag of the ID3v2 node to the file, with the writer of the tag's library, and closes
-    ''' the file. Save and Save As both write through here.
+    ''' Writes the tag of the ID3v2 node to the file, with the writer of the tag's library. Save and
+    ''' Save As both write through here. The tag is written into memory first, so the file is
+    ''' replaced only by a whole tag; when the library throws, its message is shown, the file is
+    ''' left as it was and False is returned.
     ''' </summary>
-    Private Sub WriteID3v2(ByVal _ID3v2Node As TreeNode, ByVal _FileInfo As FileInfo)
-        'ファイルストリームの作成
-        Dim _FileStream As FileStream = New FileStream(_FileInfo.FullName, FileMode.Create)
+    Private Function WriteID3v2(ByVal _ID3v2Node As TreeNode, ByVal _FileInfo As FileInfo) As Boolean
+        Dim _MemoryStream As MemoryStream = New MemoryStream
         ' The writer is chosen by the full type name of the tag node's Tag, so renaming either
-        ' library's namespace or class stops that version from matching. The target file is
-        ' created before this check.
-        Select Case _ID3v2Node.Tag.GetType.ToString
-            Case "ID3v2Lib.ID3v2_30.ID3v2"
-                'ID3v2ライブラリの作成
-                Dim _ID3v230Writer As ID3v2Lib.ID3v2_30.ID3v2Writer = New ID3v2Lib.ID3v2_30.ID3v2Writer(_FileStream)
-                Dim _ID3v230 As ID3v2Lib.ID3v2_30.ID3v2 = _ID3v2Node.Tag
-                'ID3v2ライブラリの書き込み
-                _ID3v230Writer.Write(_ID3v230)
-            Case "ID3v240Lib.ID3v240.ID3v2"
-                'ID3v2ライブラリの作成
-                Dim _ID3v240Writer As ID3v240Lib.ID3v240.ID3v2Writer = New ID3v240Lib.ID3v240.ID3v2Writer(_FileStream)
-                Dim _ID3v240 As ID3v240Lib.ID3v240.ID3v2 = _ID3v2Node.Tag
-                'ID3v2ライブラリの書き込み
-                _ID3v240Writer.Write(_ID3v240)
-        End Select
-        'ファイルストリームを閉じる
-        _FileStream.Close()
-    End Sub
+        ' library's namespace or class stops that version from matching.
+        Try
+            Select Case _ID3v2Node.Tag.GetType.ToString
+                Case "ID3v2Lib.ID3v2_30.ID3v2"
+                    'ID3v2ライブラリの作成
+                    Dim _ID3v230Writer As ID3v2Lib.ID3v2_30.ID3v2Writer = New ID3v2Lib.ID3v2_30.ID3v2Writer(_MemoryStream)
+                    Dim _ID3v230 As ID3v2Lib.ID3v2_30.ID3v2 = _ID3v2Node.Tag
+                    'ID3v2ライブラリの書き込み
+                    _ID3v230Writer.Write(_ID3v230)
+                Case "ID3v240Lib.ID3v240.ID3v2"
+                    'ID3v2ライブラリの作成
+                    Dim _ID3v240Writer As ID3v240Lib.ID3v240.ID3v2Writer = New ID3v240Lib.ID3v240.ID3v2Writer(_MemoryStream)
+                    Dim _ID3v240 As ID3v240Lib.ID3v240.ID3v2 = _ID3v2Node.Tag
+                    'ID3v2ライブラリの書き込み
+                    _ID3v240Writer.Write(_ID3v240)
+            End Select
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Return False
+        End Try
+        File.WriteAllBytes(_FileInfo.FullName, _MemoryStream.ToArray)
+        Return True
+    End Function
 
     Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaveAsToolStripMenuItem.Click
         'ルートノードの取得
@@ -188,7 +193,7 @@ Public Class Form1
             'ファイル情報の作成
             _FileInfo = New FileInfo(_SaveDialog.FileName)
             '書き込み
-            WriteID3v2(_ID3v2Node, _FileInfo)
+            If Not WriteID3v2(_ID3v2Node, _FileInfo) Then Exit Sub
             'ノードの表示名を変更
             _RootNode.Name = _FileInfo.FullName
             _RootNode.Text = _FileInfo.Name

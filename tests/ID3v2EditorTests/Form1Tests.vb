@@ -24,9 +24,11 @@ Public Class Form1Tests
         FileNode = DirectCast(addTreeNode.Invoke(Window, {New FileInfo(Path), ID3v2}), TreeNode)
         FileNode.ExpandAll()
         Window.Show()
+        AddHandler Application.Idle, AddressOf CloseMessageBoxes
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        RemoveHandler Application.Idle, AddressOf CloseMessageBoxes
         Window.Dispose()
         File.Delete(Path)
     End Sub
@@ -36,6 +38,16 @@ Public Class Form1Tests
             Return FileNode.Nodes(0).Nodes(0)
         End Get
     End Property
+
+    ''' <summary>The title of each message box shown, which is closed at once.</summary>
+    Private ReadOnly MessageBoxesShown As New List(Of String)
+
+    Private Sub CloseMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
+        For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().DeclaringType Is GetType(MessageBox)).ToList()
+            MessageBoxesShown.Add(box.Text)
+            box.Close()
+        Next
+    End Sub
 
     Private Sub Selects(ByVal node As TreeNode)
         Window.TreeView1.SelectedNode = node
@@ -133,10 +145,23 @@ Public Class Form1Tests
         Assert.Same(comment, ID3v2.ID3v2Frames(0))
         Assert.Same(FramesNode.Nodes(0), Window.TreeView1.SelectedNode)
         comment.Language = "eng"
-        comment.ShortContentDescrip_ = ""
         comment.TheActualText = "Added"
         Window.SaveToolStripMenuItem.PerformClick()
-        Assert.Equal("Added", DirectCast(Read(File.ReadAllBytes(Path)).ID3v2Frames(0), Comments).TheActualText)
+        Dim saved = DirectCast(Read(File.ReadAllBytes(Path)).ID3v2Frames(0), Comments)
+        Assert.Equal({"eng", "", "Added"}, {saved.Language, saved.ShortContentDescrip_, saved.TheActualText})
+    End Sub
+
+    <Fact>
+    Public Sub SaveOfAFrameTheLibraryCannotWriteShowsWhyAndLeavesTheFileAsItWas()
+        Dim before = File.ReadAllBytes(Path)
+        Selects(FramesNode)
+        Add("Comments")
+
+        Window.SaveToolStripMenuItem.PerformClick()
+
+        Assert.Equal({ID3v2Editor.My.MyProject.Application.Info.Title}, MessageBoxesShown)
+        Assert.Equal(before, File.ReadAllBytes(Path))
+        Assert.False(Window.IsDisposed)
     End Sub
 
     <Fact>
