@@ -829,7 +829,8 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadDateOfPurch_(ByVal _BinaryReader As BinaryReader) As String
 
-        Return ReadTextStringAccordingToEncoding(_BinaryReader, TextEncodingDescriptionByte.ISO_8859_1)
+        ' The date is eight ISO-8859-1 characters, YYYYMMDD, with no terminator.
+        Return Encoding.GetEncoding("iso-8859-1").GetString(_BinaryReader.ReadBytes(8))
 
     End Function
 
@@ -857,7 +858,8 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadValidUntil(ByVal _BinaryReader As BinaryReader) As String
 
-        Return ReadTextStringAccordingToEncoding(_BinaryReader, TextEncodingDescriptionByte.ISO_8859_1)
+        ' The date is eight ISO-8859-1 characters, YYYYMMDD, with no terminator.
+        Return Encoding.GetEncoding("iso-8859-1").GetString(_BinaryReader.ReadBytes(8))
 
     End Function
 
@@ -1148,10 +1150,11 @@ Module BinaryReaderExtensions
                 ' result.
                 Return Encoding.GetEncoding("iso-8859-1").GetString(bytes.ToArray())
             Case TextEncodingDescriptionByte.UTF_16, TextEncodingDescriptionByte.UTF_16BE
-                ' For UTF-16 these two bytes are taken as the byte order mark and skipped without
-                ' being checked, and the text is decoded little-endian. UTF-16BE has no byte
-                ' order mark and is decoded big-endian.
-                If _TextEncoding = TextEncodingDescriptionByte.UTF_16 Then _BinaryReader.ReadBytes(2)
+                ' For UTF-16 these two bytes are the byte order mark: $FE FF gives big-endian text,
+                ' anything else little-endian. UTF-16BE has no byte order mark and is decoded
+                ' big-endian.
+                Dim byteOrderMark As Byte() = {}
+                If _TextEncoding = TextEncodingDescriptionByte.UTF_16 Then byteOrderMark = _BinaryReader.ReadBytes(2)
                 ' The text is read two bytes, one code unit, at a time, and ends at the first
                 ' code unit $00 00 or at the end of the stream. A zero byte inside a code unit,
                 ' as in "A" = $41 00, is part of the text. The terminator is not kept.
@@ -1161,7 +1164,7 @@ Module BinaryReaderExtensions
                     codeUnit = _BinaryReader.ReadBytes(2)
                 End While
 
-                If _TextEncoding = TextEncodingDescriptionByte.UTF_16BE Then Return Encoding.BigEndianUnicode.GetString(bytes.ToArray())
+                If _TextEncoding = TextEncodingDescriptionByte.UTF_16BE OrElse byteOrderMark.SequenceEqual({&HFE, &HFF}) Then Return Encoding.BigEndianUnicode.GetString(bytes.ToArray())
                 Return System.Text.Encoding.Unicode.GetString(bytes.ToArray())
             Case TextEncodingDescriptionByte.UTF_8
                 Try

@@ -257,8 +257,11 @@ Friend Module BinaryWriterExtensions
 	<Extension()> Public Sub WritePictureData(ByVal _BinaryWriter As BinaryWriter, ByVal _PictureData As Image)
 		Dim _PictureDataStream As New MemoryStream
 		' The image is saved in its own RawFormat, so the MIME type written before it must
-		' name that same format.
-		_PictureData.Save(_PictureDataStream, _PictureData.RawFormat)
+		' name that same format. A bitmap made in memory has no encoder for its RawFormat and
+		' is saved as PNG.
+		Dim _ImageFormat As ImageFormat = _PictureData.RawFormat
+		If _ImageFormat.Guid = ImageFormat.MemoryBmp.Guid Then _ImageFormat = ImageFormat.Png
+		_PictureData.Save(_PictureDataStream, _ImageFormat)
 		_BinaryWriter.Write(_PictureDataStream.ToArray)
 	End Sub
 
@@ -331,7 +334,8 @@ Friend Module BinaryWriterExtensions
 	End Sub
 
 	<Extension()> Public Sub WriteDateOfPurch_(ByVal _BinaryWriter As BinaryWriter, ByVal _DateOfPurch_ As String)
-		WriteTextString(_BinaryWriter, _DateOfPurch_)
+		' The date is eight ISO-8859-1 characters, YYYYMMDD, with no terminator.
+		_BinaryWriter.Write(Encoding.GetEncoding("iso-8859-1").GetBytes(If(_DateOfPurch_, String.Empty)))
 	End Sub
 	<Extension()> Public Sub WriteSeller(ByVal _BinaryWriter As BinaryWriter, ByVal _TextEncoding As TextEncodingDescriptionByte, ByVal _Seller As String)
 		WriteTextStringAccordingToEncoding(_BinaryWriter, _Seller, _TextEncoding)
@@ -341,7 +345,8 @@ Friend Module BinaryWriterExtensions
 	End Sub
 
 	<Extension()> Public Sub WriteValidUntil(ByVal _BinaryWriter As BinaryWriter, ByVal _ValidUntil As String)
-		WriteTextString(_BinaryWriter, _ValidUntil)
+		' The date is eight ISO-8859-1 characters, YYYYMMDD, with no terminator.
+		_BinaryWriter.Write(Encoding.GetEncoding("iso-8859-1").GetBytes(If(_ValidUntil, String.Empty)))
 	End Sub
 
 	<Extension()> Public Sub WriteContactURL(ByVal _BinaryWriter As BinaryWriter, ByVal _ContactURL As String)
@@ -427,7 +432,13 @@ Friend Module BinaryWriterExtensions
 		' empty stream gives a zero-length buffer and writes nothing.
 		_AudioData.Position = 0
 		Dim _AudioDataBytes(CInt(_AudioData.Length - 1)) As Byte
-		_AudioData.Read(_AudioDataBytes, 0, CInt(_AudioData.Length))
+		' A stream may return fewer bytes than asked, so reading goes on until the buffer is
+		' full or the stream gives nothing more.
+		Dim _Offset As Integer = 0 : Dim _Count As Integer
+		Do
+			_Count = _AudioData.Read(_AudioDataBytes, _Offset, _AudioDataBytes.Length - _Offset)
+			_Offset += _Count
+		Loop While _Count > 0 AndAlso _Offset < _AudioDataBytes.Length
 		_BinaryWriter.Write(_AudioDataBytes)
 	End Sub
 
@@ -454,9 +465,9 @@ Friend Module BinaryWriterExtensions
 	''' <summary>Converts a System.String to a byte() corresponding to <paramref name="_TextEncoding"/> according to the ID3v2 specification and writes it to the given stream.</summary>
 	Private Sub WriteTextStringAccordingToEncoding(ByVal _BinaryWriter As BinaryWriter, ByVal _String As String, ByVal _TextEncoding As TextEncodingDescriptionByte)
 		Dim _StringBytes() As Byte
-		' Every branch first takes the string's bytes in the system default code page and then
-		' converts those bytes to the target encoding.
-		Dim _Source As Encoding = Encoding.Default
+		' Every branch first takes the string's bytes in UTF-8, which holds every character, and
+		' then converts those bytes to the target encoding.
+		Dim _Source As Encoding = Encoding.UTF8
 		' A text field that was never set is written as empty text.
 		If _String Is Nothing Then _String = String.Empty
 		Select Case _TextEncoding

@@ -6,7 +6,7 @@ Public Class ReaderTests
         Dim body = Join(
             Frame("TIT2", Join({3}, Text.Encoding.UTF8.GetBytes("Tïtle"), {0})),
             Frame("COMM", Join({0}, Latin1("eng"), Latin1("short"), {0}, Latin1("the text"), {0})),
-            Frame("TXXX", Join({1, &HFF, &HFE}, Text.Encoding.Unicode.GetBytes("key"), {0, 0, &HFF, &HFE}, Text.Encoding.Unicode.GetBytes("value"), {0, 0})),
+            Frame("TXXX", Join({1, &HFF, &HFE}, Text.Encoding.Unicode.GetBytes("kĀy"), {0, 0, &HFE, &HFF}, Text.Encoding.BigEndianUnicode.GetBytes("value"), {0, 0})),
             Frame("APIC", Join({0}, Latin1("image/png"), {0, 3}, Latin1("cover"), {0}, SmallPng())),
             Frame("XYZ1", {9, 8, 7, 0, 6}),
             New Byte(19) {})
@@ -24,7 +24,7 @@ Public Class ReaderTests
         Dim comment = Assert.IsType(Of Comments)(tag.ID3v2Frames(1))
         Assert.Equal({"eng", "short", "the text"}, {comment.Language, comment.ShortContentDescrip_, comment.TheActualText})
         Dim userText = Assert.IsType(Of UserDefinedTextInformationFrame)(tag.ID3v2Frames(2))
-        Assert.Equal({"key", "value"}, {userText.Description, userText.Value})
+        Assert.Equal({"kĀy", "value"}, {userText.Description, userText.Value})
         Dim picture = Assert.IsType(Of AttachedPicture)(tag.ID3v2Frames(3))
         Assert.Equal({"image/png", "cover"}, {picture.MimeType, picture.Description})
         Assert.Equal(PictureType.CoverFront, picture.PictureType)

@@ -31,6 +31,7 @@ Public Class WriterTests
             Case "ReverbRight", "PreviewLength" : Return 513
             Case "BufferSize" : Return 70000
             Case "EmbeddedInfoFlag" : Return 1
+            Case "DateOfPurch_", "ValidUntil" : Return "20261216"
             Case "OffsetToNextTag" : Return 3000000000L
             Case "MinimumOffsetToNextTag" : Return 4000000000L
             Case "Counter" : Return If(TypeOf frame Is PlayCounter, CObj(5000000000L), Nothing)
@@ -93,15 +94,30 @@ Public Class WriterTests
     <InlineData(TextEncodingDescriptionByte.UTF_16)>
     <InlineData(TextEncodingDescriptionByte.UTF_8)>
     <InlineData(TextEncodingDescriptionByte.UTF_16BE)>
-    Public Sub TextWrittenInEachEncodingReadsBackEqual(ByVal encoding As TextEncodingDescriptionByte)
-        Dim original As New ID3v2(New MemoryStream(Audio))
+    Public Sub TextWrittenInEachEncodingAndAudioGivenAByteAReadReadBackEqual(ByVal encoding As TextEncodingDescriptionByte)
+        Dim original As New ID3v2(New OneByteAReadStream(Audio))
         Dim comment As New Comments With {.TextEncoding = encoding, .Language = "fra", .ShortContentDescrip_ = "Café", .TheActualText = "À bientôt"}
         original.ID3v2Frames.Add(comment)
 
-        Dim again = DirectCast(Read(Write(original)).ID3v2Frames.Single(), Comments)
+        Dim parsed = Read(Write(original))
 
+        Dim again = DirectCast(parsed.ID3v2Frames.Single(), Comments)
         Assert.Equal({"fra", "Café", "À bientôt"}, {again.Language, again.ShortContentDescrip_, again.TheActualText})
+        Assert.Equal(Audio, DirectCast(parsed.AudioData, MemoryStream).ToArray())
     End Sub
+
+    ''' <summary>Audio data in a stream that gives at most one byte a read, as a stream may.</summary>
+    Private Class OneByteAReadStream
+        Inherits MemoryStream
+
+        Public Sub New(ByVal bytes As Byte())
+            MyBase.New(bytes)
+        End Sub
+
+        Public Overrides Function Read(ByVal buffer As Byte(), ByVal offset As Integer, ByVal count As Integer) As Integer
+            Return MyBase.Read(buffer, offset, Math.Min(count, 1))
+        End Function
+    End Class
 
     <Fact>
     Public Sub SynchronisedLyricsAndPlayCounterBuiltByteByByteReadRight()
@@ -121,13 +137,15 @@ Public Class WriterTests
     End Sub
 
     <Fact>
-    Public Sub FrameFlagsPopularimeterCountersAndBigEndianTextBuiltByteByByteReadRightAndWriteBackTheSameBytes()
+    Public Sub FrameFlagsPopularimeterCountersBigEndianTextAndEightCharacterDatesBuiltByteByByteReadRightAndWriteBackTheSameBytes()
         Dim original = Tag(4, 0, Join(
             FlaggedFrame("TIT2", {&H40, 0}, Join({0}, Latin1("Kept"), {0})),
             FlaggedFrame("TPE1", {&H10, &H2}, Join({0}, Latin1("Fixed"), {0})),
             Frame("POPM", Join(Latin1("a@b.c"), {0, 200, 0, 0, 0, 7})),
             Frame("POPM", Join(Latin1("d@e.f"), {0, 100})),
-            Frame("TIT3", Join({2}, Text.Encoding.BigEndianUnicode.GetBytes("Big end"), {0, 0}))), Audio)
+            Frame("TIT3", Join({2}, Text.Encoding.BigEndianUnicode.GetBytes("Big end"), {0, 0})),
+            Frame("OWNE", Join({0}, Latin1("USD9.99"), {0}, Latin1("20261216Shop"), {0})),
+            Frame("COMR", Join({0}, Latin1("USD1.00"), {0}, Latin1("20271231http://x.test"), {0, 1}, Latin1("Seller"), {0}, Latin1("Desc"), {0}, Latin1("image/png"), {0}))), Audio)
 
         Dim parsed = Read(original)
 
@@ -137,6 +155,10 @@ Public Class WriterTests
         Assert.Equal({CObj(CByte(200)), 7L}, {DirectCast(frames(2), Popularimeter).Rating, DirectCast(frames(2), Popularimeter).Counter})
         Assert.Null(DirectCast(frames(3), Popularimeter).Counter)
         Assert.Equal("Big end", DirectCast(frames(4), SubtitleOrDescriptionRefinement).Information)
+        Dim ownership = DirectCast(frames(5), OwnershipFrame)
+        Assert.Equal({"USD9.99", "20261216", "Shop"}, {ownership.PricePaid, ownership.DateOfPurch_, ownership.Seller})
+        Dim commercial = DirectCast(frames(6), CommercialFrame)
+        Assert.Equal({"20271231", "http://x.test", "Seller"}, {commercial.ValidUntil, commercial.ContactURL, commercial.NameOfSeller})
         Assert.Equal(original, Write(parsed))
     End Sub
 
