@@ -99,8 +99,9 @@ Public Class Form1
             Dim _ID3v230Reader As ID3v2Lib.ID3v2_30.ID3v2Reader = New ID3v2Lib.ID3v2_30.ID3v2Reader(_FileStream)
             ' The file is read as ID3v2.3.0 first. On ID3v2Exception the stream is rewound to the
             ' start, because the first reader has moved the position, and read again as ID3v2.4.0.
-            ' Only ID3v2NotSupportedException from the second read is shown to the user; any other
-            ' exception is not caught here.
+            ' ID3v2NotSupportedException and EndOfStreamException, a file too short for its tag, from
+            ' the second read are shown to the user; any other exception is not caught here. The
+            ' stream is closed however the reads end.
             Try
                 'ID3v2ライブラリの読み込み
                 Dim _ID3v230 As ID3v2Lib.ID3v2_30.ID3v2 = _ID3v230Reader.Read
@@ -128,10 +129,14 @@ Public Class Form1
                 Catch ex2 As ID3v240Lib.ID3v240.ID3v2NotSupportedException
                     'ID3v2ライブラリの読み取り失敗
                     MessageBox.Show(ex2.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Catch ex3 As EndOfStreamException
+                    'ID3v2ライブラリの読み取り失敗
+                    MessageBox.Show(ex3.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End Try
+            Finally
+                'ファイルストリームを閉じる(タグと音声はメモリに読み込み済み)
+                _FileStream.Close()
             End Try
-            'ファイルストリームを閉じる(タグと音声はメモリに読み込み済み)
-            _FileStream.Close()
         End If
     End Sub
 

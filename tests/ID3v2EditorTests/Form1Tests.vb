@@ -113,6 +113,39 @@ Public Class Form1Tests
         Assert.Equal(IO.Path.GetFileName(Path), FileNode.Text)
     End Sub
 
+    ''' <summary>Runs File > Open, answering the file dialog with the given path.</summary>
+    Private Sub Open(ByVal filePath As String)
+        Dim answer As EventHandler =
+            Sub()
+                For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().DeclaringType Is GetType(CommonDialog)).ToList()
+                    Dim controls As New List(Of Control) From {dialog}
+                    Dim index = 0
+                    While index < controls.Count
+                        controls.AddRange(controls(index).Controls.Cast(Of Control))
+                        index += 1
+                    End While
+                    controls.OfType(Of ComboBox).First(Function(box) box.GetType() Is GetType(ComboBox) AndAlso box.DropDownStyle = ComboBoxStyle.DropDown).Text = filePath
+                    DirectCast(dialog.AcceptButton, Button).PerformClick()
+                Next
+            End Sub
+        AddHandler Application.Idle, answer
+        Window.OpenToolStripMenuItem.PerformClick()
+        RemoveHandler Application.Idle, answer
+    End Sub
+
+    <Fact>
+    Public Sub OpenOfAFileTooShortForATagShowsWhyAndLeavesTheFileFree()
+        Dim emptyFile = Path & ".mp3"
+        File.WriteAllBytes(emptyFile, {})
+
+        Open(emptyFile)
+
+        Assert.Equal({ID3v2Editor.My.MyProject.Application.Info.Title}, MessageBoxesShown)
+        Assert.Equal(1, Window.TreeView1.Nodes.Count)
+        File.Open(emptyFile, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
+        File.Delete(emptyFile)
+    End Sub
+
     ''' <summary>Runs Edit > Add, answering the dialog with the node of the given text, or Cancel.</summary>
     Private Function Add(ByVal choice As String) As String()
         Dim dialog = ID3v2Editor.My.MyProject.Forms.Form2
