@@ -325,7 +325,8 @@ Friend Module BinaryWriterExtensions
 	End Sub
 
 	<Extension()> Public Sub WritePosition(ByVal _BinaryWriter As BinaryWriter, ByVal _Position As Object)
-
+		' The position is written as the bytes it holds, big-endian.
+		_BinaryWriter.Write(CType(_Position, Byte()))
 	End Sub
 
 

@@ -863,3 +863,222 @@ Friend Class TermsOfUseOperation
     End Function
 End Class
 #End Region
+
+#Region "Event timing codes"
+Friend Class EventTimingCodesOperation
+    Inherits ID3v2FrameOperation
+
+    Public Overrides Sub Create()
+        Me.ID3v2Frame = New EventTimingCodes()
+    End Sub
+
+    Public Overrides Function ReadField(_Stream As IO.Stream) As ID3v2Frame
+        Dim BinaryReader As New IO.BinaryReader(_Stream)
+        Dim EventTimingCodes As EventTimingCodes = Me.ID3v2Frame
+
+        ' The time stamp format comes before the events, both here and in WriteField.
+        EventTimingCodes.TimeStampFormat = BinaryReader.ReadTimeStampFormat
+        EventTimingCodes.EventData = BinaryReader.ReadField()
+
+        Return EventTimingCodes
+    End Function
+
+    Protected Overrides Function WriteField(_ID3v2Frame As ID3v2Frame) As System.IO.MemoryStream
+        Dim EventTimingCodes As EventTimingCodes = _ID3v2Frame
+
+        Dim MemoryStream As New MemoryStream
+        Dim BinaryWriter As New BinaryWriter(MemoryStream)
+
+        BinaryWriter.WriteTimeStampFormat(EventTimingCodes.TimeStampFormat)
+        BinaryWriter.Write(EventTimingCodes.EventData)
+
+        Return MemoryStream
+    End Function
+End Class
+#End Region
+
+
+#Region "MPEG location lookup table"
+Friend Class MPEGLocationLookupTableOperation
+    Inherits ID3v2FrameOperation
+
+    Public Overrides Sub Create()
+        Me.ID3v2Frame = New MPEGLocationLookupTable()
+    End Sub
+
+    Public Overrides Function ReadField(_Stream As IO.Stream) As ID3v2Frame
+        Dim BinaryReader As New IO.BinaryReader(_Stream)
+        Dim MPEGLocationLookupTable As MPEGLocationLookupTable = Me.ID3v2Frame
+
+        ' The five fixed fields come first, then the deviations to the end of the frame.
+        MPEGLocationLookupTable.MPEGFramesBetweenReference = BinaryReader.ReadMPEGFramesBetweenReference
+        MPEGLocationLookupTable.BytesBetweenReference = BinaryReader.ReadBytesBetweenReference
+        MPEGLocationLookupTable.MillisecondsBetweenReference = BinaryReader.ReadMillisecondsBetweenReference
+        MPEGLocationLookupTable.BitsForBytesDeviation = BinaryReader.ReadBitsForBytesDeviation
+        MPEGLocationLookupTable.BitsForMillisecondsDeviation = BinaryReader.ReadBitsForMillisecondsDeviation
+        MPEGLocationLookupTable.Deviations = BinaryReader.ReadField()
+
+        Return MPEGLocationLookupTable
+    End Function
+
+    Protected Overrides Function WriteField(_ID3v2Frame As ID3v2Frame) As System.IO.MemoryStream
+        Dim MPEGLocationLookupTable As MPEGLocationLookupTable = _ID3v2Frame
+
+        Dim MemoryStream As New MemoryStream
+        Dim BinaryWriter As New BinaryWriter(MemoryStream)
+
+        BinaryWriter.WriteMPEGFramesBetweenReference(MPEGLocationLookupTable.MPEGFramesBetweenReference)
+        BinaryWriter.WriteBytesBetweenReference(MPEGLocationLookupTable.BytesBetweenReference)
+        BinaryWriter.WriteMillisecondsBetweenReference(MPEGLocationLookupTable.MillisecondsBetweenReference)
+        BinaryWriter.WriteBitsForBytesDeviation(MPEGLocationLookupTable.BitsForBytesDeviation)
+        BinaryWriter.WriteBitsForMillisecondsDeviation(MPEGLocationLookupTable.BitsForMillisecondsDeviation)
+        BinaryWriter.Write(MPEGLocationLookupTable.Deviations)
+
+        Return MemoryStream
+    End Function
+End Class
+#End Region
+
+
+#Region "Relative volume adjustment (2)"
+Friend Class RelativeVolumeAdjustment2Operation
+    Inherits ID3v2FrameOperation
+
+    Public Overrides Sub Create()
+        Me.ID3v2Frame = New RelativeVolumeAdjustment2()
+    End Sub
+
+    Public Overrides Function ReadField(_Stream As IO.Stream) As ID3v2Frame
+        Dim BinaryReader As New IO.BinaryReader(_Stream)
+        Dim RelativeVolumeAdjustment2 As RelativeVolumeAdjustment2 = Me.ID3v2Frame
+
+        ' The identification ends with $00, then the channels run to the end of the frame.
+        RelativeVolumeAdjustment2.Identification = BinaryReader.ReadIdentification
+        RelativeVolumeAdjustment2.ChannelData = BinaryReader.ReadField()
+
+        Return RelativeVolumeAdjustment2
+    End Function
+
+    Protected Overrides Function WriteField(_ID3v2Frame As ID3v2Frame) As System.IO.MemoryStream
+        Dim RelativeVolumeAdjustment2 As RelativeVolumeAdjustment2 = _ID3v2Frame
+
+        Dim MemoryStream As New MemoryStream
+        Dim BinaryWriter As New BinaryWriter(MemoryStream)
+
+        BinaryWriter.WriteIdentification(RelativeVolumeAdjustment2.Identification)
+        BinaryWriter.Write(RelativeVolumeAdjustment2.ChannelData)
+
+        Return MemoryStream
+    End Function
+End Class
+#End Region
+
+
+#Region "Equalisation (2)"
+Friend Class Equalisation2Operation
+    Inherits ID3v2FrameOperation
+
+    Public Overrides Sub Create()
+        Me.ID3v2Frame = New Equalisation2()
+    End Sub
+
+    Public Overrides Function ReadField(_Stream As IO.Stream) As ID3v2Frame
+        Dim BinaryReader As New IO.BinaryReader(_Stream)
+        Dim Equalisation2 As Equalisation2 = Me.ID3v2Frame
+
+        ' The interpolation method and the identification come first, then the adjustment points to the end of the frame.
+        Equalisation2.InterpolationMethod = CType(BinaryReader.ReadInterpolationMethod, InterpolationMethod)
+        Equalisation2.Identification = BinaryReader.ReadIdentification
+        Equalisation2.AdjustmentPoints = BinaryReader.ReadField()
+
+        Return Equalisation2
+    End Function
+
+    Protected Overrides Function WriteField(_ID3v2Frame As ID3v2Frame) As System.IO.MemoryStream
+        Dim Equalisation2 As Equalisation2 = _ID3v2Frame
+
+        Dim MemoryStream As New MemoryStream
+        Dim BinaryWriter As New BinaryWriter(MemoryStream)
+
+        BinaryWriter.WriteInterpolationMethod(CByte(Equalisation2.InterpolationMethod))
+        BinaryWriter.WriteIdentification(Equalisation2.Identification)
+        BinaryWriter.Write(Equalisation2.AdjustmentPoints)
+
+        Return MemoryStream
+    End Function
+End Class
+#End Region
+
+
+#Region "Position synchronisation frame"
+Friend Class PositionSynchronisationFrameOperation
+    Inherits ID3v2FrameOperation
+
+    Public Overrides Sub Create()
+        Me.ID3v2Frame = New PositionSynchronisationFrame()
+    End Sub
+
+    Public Overrides Function ReadField(_Stream As IO.Stream) As ID3v2Frame
+        Dim BinaryReader As New IO.BinaryReader(_Stream)
+        Dim PositionSynchronisationFrame As PositionSynchronisationFrame = Me.ID3v2Frame
+
+        ' The time stamp format comes before the position, both here and in WriteField.
+        PositionSynchronisationFrame.TimeStampFormat = BinaryReader.ReadTimeStampFormat
+        PositionSynchronisationFrame.Position = BinaryReader.ReadField()
+
+        Return PositionSynchronisationFrame
+    End Function
+
+    Protected Overrides Function WriteField(_ID3v2Frame As ID3v2Frame) As System.IO.MemoryStream
+        Dim PositionSynchronisationFrame As PositionSynchronisationFrame = _ID3v2Frame
+
+        Dim MemoryStream As New MemoryStream
+        Dim BinaryWriter As New BinaryWriter(MemoryStream)
+
+        BinaryWriter.WriteTimeStampFormat(PositionSynchronisationFrame.TimeStampFormat)
+        BinaryWriter.WritePosition(PositionSynchronisationFrame.Position)
+
+        Return MemoryStream
+    End Function
+End Class
+#End Region
+
+
+#Region "Audio seek point index"
+Friend Class AudioSeekPointIndexOperation
+    Inherits ID3v2FrameOperation
+
+    Public Overrides Sub Create()
+        Me.ID3v2Frame = New AudioSeekPointIndex()
+    End Sub
+
+    Public Overrides Function ReadField(_Stream As IO.Stream) As ID3v2Frame
+        Dim BinaryReader As New IO.BinaryReader(_Stream)
+        Dim AudioSeekPointIndex As AudioSeekPointIndex = Me.ID3v2Frame
+
+        ' The four fixed fields come first, then the fractions to the end of the frame.
+        AudioSeekPointIndex.IndexedDataStart = BinaryReader.ReadIndexedDataStart
+        AudioSeekPointIndex.IndexedDataLength = BinaryReader.ReadIndexedDataLength
+        AudioSeekPointIndex.NumberOfIndexPoints = BinaryReader.ReadNumberOfIndexPoints
+        AudioSeekPointIndex.BitsPerIndexPoint = BinaryReader.ReadBitsPerIndexPoint
+        AudioSeekPointIndex.FractionsAtIndex = BinaryReader.ReadField()
+
+        Return AudioSeekPointIndex
+    End Function
+
+    Protected Overrides Function WriteField(_ID3v2Frame As ID3v2Frame) As System.IO.MemoryStream
+        Dim AudioSeekPointIndex As AudioSeekPointIndex = _ID3v2Frame
+
+        Dim MemoryStream As New MemoryStream
+        Dim BinaryWriter As New BinaryWriter(MemoryStream)
+
+        BinaryWriter.WriteIndexedDataStart(AudioSeekPointIndex.IndexedDataStart)
+        BinaryWriter.WriteIndexedDataLength(AudioSeekPointIndex.IndexedDataLength)
+        BinaryWriter.WriteNumberOfIndexPoints(AudioSeekPointIndex.NumberOfIndexPoints)
+        BinaryWriter.WriteBitsPerIndexPoint(AudioSeekPointIndex.BitsPerIndexPoint)
+        BinaryWriter.Write(AudioSeekPointIndex.FractionsAtIndex)
+
+        Return MemoryStream
+    End Function
+End Class
+#End Region

@@ -138,6 +138,10 @@ Friend Class ID3v2FrameOperationFactory
             ' The remaining IDs are the non-text frames, each with its own operation class.
             Case "MCDI"
                 _ID3v2FrameOperation = New MusicCDIdentifierOperation
+            Case "ETCO"
+                _ID3v2FrameOperation = New EventTimingCodesOperation
+            Case "MLLT"
+                _ID3v2FrameOperation = New MPEGLocationLookupTableOperation
             Case "SYTC"
                 _ID3v2FrameOperation = New SynchronisedTempoCodesOperation
             Case "USLT"
@@ -146,6 +150,10 @@ Friend Class ID3v2FrameOperationFactory
                 _ID3v2FrameOperation = New SynchronisedLyricsOrTextOperation
             Case "COMM"
                 _ID3v2FrameOperation = New CommentsOperation
+            Case "RVA2"
+                _ID3v2FrameOperation = New RelativeVolumeAdjustment2Operation
+            Case "EQU2"
+                _ID3v2FrameOperation = New Equalisation2Operation
             Case "RVRB"
                 _ID3v2FrameOperation = New ReverbOperation
             Case "APIC"
@@ -162,6 +170,8 @@ Friend Class ID3v2FrameOperationFactory
                 _ID3v2FrameOperation = New AudioEncryptionOperation
             Case "LINK"
                 _ID3v2FrameOperation = New LinkedInformationOperation
+            Case "POSS"
+                _ID3v2FrameOperation = New PositionSynchronisationFrameOperation
             Case "USER"
                 _ID3v2FrameOperation = New TermsOfUseOperation
             Case "OWNE"
@@ -178,6 +188,8 @@ Friend Class ID3v2FrameOperationFactory
                 _ID3v2FrameOperation = New SignatureFrameOperation
             Case "SEEK"
                 _ID3v2FrameOperation = New SeekFrameOperation
+            Case "ASPI"
+                _ID3v2FrameOperation = New AudioSeekPointIndexOperation
             ' An unknown ID never makes this fail. The ID is passed to the undeclared operation,
             ' so the writer can still process frames it has no class for.
             Case Else

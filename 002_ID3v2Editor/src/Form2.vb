@@ -600,6 +600,10 @@ Public Class Form2
                 id3v2FrameTreeNode = New ID3v240Lib.ID3v240.UserDefinedUrlLinkFrame()
             Case "Music CD identifier"
                 id3v2FrameTreeNode = New ID3v240Lib.ID3v240.MusicCDIdentifier()
+            Case "Event timing codes"
+                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.EventTimingCodes()
+            Case "MPEG location lookup table"
+                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.MPEGLocationLookupTable()
             Case "Synchronised tempo codes"
                 id3v2FrameTreeNode = New ID3v240Lib.ID3v240.SynchronisedTempoCodes()
             Case "Unsynchronised lyric/text transcription"
@@ -608,6 +612,10 @@ Public Class Form2
                 id3v2FrameTreeNode = New ID3v240Lib.ID3v240.SynchronisedLyricsOrText()
             Case "Comments"
                 id3v2FrameTreeNode = New ID3v240Lib.ID3v240.Comments()
+            Case "Relative volume adjustment (2)"
+                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.RelativeVolumeAdjustment2()
+            Case "Equalisation (2)"
+                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.Equalisation2()
             Case "Reverb"
                 id3v2FrameTreeNode = New ID3v240Lib.ID3v240.Reverb()
             Case "Attached picture"
@@ -624,6 +632,8 @@ Public Class Form2
                 id3v2FrameTreeNode = New ID3v240Lib.ID3v240.AudioEncryption()
             Case "Linked information"
                 id3v2FrameTreeNode = New ID3v240Lib.ID3v240.LinkedInformation()
+            Case "Position synchronisation frame"
+                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.PositionSynchronisationFrame()
             Case "Terms of use"
                 id3v2FrameTreeNode = New ID3v240Lib.ID3v240.TermsOfUseFrame()
             Case "Ownership frame"
@@ -640,6 +650,8 @@ Public Class Form2
                 id3v2FrameTreeNode = New ID3v240Lib.ID3v240.SignatureFrame()
             Case "Seek frame"
                 id3v2FrameTreeNode = New ID3v240Lib.ID3v240.SeekFrame()
+            Case "Audio seek point index"
+                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.AudioSeekPointIndex()
             ' Frame stays Nothing so that the code below sets _TreeNode to Nothing and does not
             ' keep the previous selection.
             Case Else

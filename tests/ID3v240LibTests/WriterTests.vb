@@ -32,7 +32,9 @@ Public Class WriterTests
             Case "BufferSize" : Return 70000
             Case "EmbeddedInfoFlag" : Return 1
             Case "DateOfPurch_", "ValidUntil" : Return "20261216"
-            Case "OffsetToNextTag" : Return 3000000000L
+            Case "OffsetToNextTag", "IndexedDataStart" : Return 3000000000L
+            Case "MPEGFramesBetweenReference", "NumberOfIndexPoints" : Return 772
+            Case "BytesBetweenReference", "MillisecondsBetweenReference" : Return 66051
             Case "MinimumOffsetToNextTag" : Return 4000000000L
             Case "Counter" : Return If(TypeOf frame Is PlayCounter, CObj(5000000000L), Nothing)
         End Select
@@ -46,6 +48,7 @@ Public Class WriterTests
         If propertyType Is GetType(ReceivedAs) Then Return ReceivedAs.FileOverTheInternet
         If propertyType Is GetType(TimeStampFormat) Then Return TimeStampFormat.AbsoluteTime32BitSizedUsingMillisecondsAsUnit
         If propertyType Is GetType(ContentTypeEnum) Then Return ContentTypeEnum.IsLyrics
+        If propertyType Is GetType(InterpolationMethod) Then Return InterpolationMethod.Linear
         Return Nothing
     End Function
 
@@ -70,7 +73,7 @@ Public Class WriterTests
         For Each added In EveryFrame()
             original.ID3v2Frames.Add(added)
         Next
-        Assert.Equal(78, original.ID3v2Frames.Count)
+        Assert.Equal(84, original.ID3v2Frames.Count)
         original.IsExtendedHeader = True
         original.IsFooterPresent = footer
         original.Padding = 33

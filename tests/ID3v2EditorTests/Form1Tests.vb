@@ -198,6 +198,19 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub AddMakesTheVersion240FramesThatHoldNoTextAndTheySave()
+        Selects(FramesNode)
+
+        For Each label In {"Event timing codes", "MPEG location lookup table", "Relative volume adjustment (2)", "Equalisation (2)", "Position synchronisation frame", "Audio seek point index"}
+            Add(label)
+        Next
+        Window.SaveToolStripMenuItem.PerformClick()
+
+        Assert.Empty(MessageBoxesShown)
+        Assert.Equal({"ETCO", "MLLT", "RVA2", "EQU2", "POSS", "ASPI", "TIT2", "TPE1"}, Read(File.ReadAllBytes(Path)).ID3v2Frames.Select(Function(f) f.FrameID))
+    End Sub
+
+    <Fact>
     Public Sub AddOnAFrameOffersTheNamesOfItsVersionAndPutsTheFrameAfterIt()
         Selects(FramesNode.Nodes(0))
         Dim offered240 = Add("Mood")
