@@ -436,6 +436,8 @@ Public Class Form2
                 id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.AudioEncryption()
             Case "Linked information"
                 id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.LinkedInformation()
+            Case "Position synchronisation frame"
+                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.PositionSynchronisationFrame()
             Case "Terms of use"
                 id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.TermsOfUseFrame()
             Case "Ownership frame"

@@ -604,6 +604,15 @@ Public Class LinkedInformation
 
 End Class
 
+Public Class PositionSynchronisationFrame
+    Inherits ID3v2Frame
+
+    Public Sub New()
+        MyBase.New("POSS")
+    End Sub
+
+End Class
+
 Public Class TermsOfUseFrame
     Inherits ID3v2Frame
 

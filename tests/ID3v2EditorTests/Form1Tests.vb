@@ -225,9 +225,11 @@ Public Class Form1Tests
         Dim offered230 = Add("Year")
         Assert.DoesNotContain("Mood", offered230)
         Assert.Equal("TYER", Assert.IsType(Of ID3v2Lib.ID3v2_30.Year)(tag230.ID3v2Frames(1)).FrameID)
+        Add("Position synchronisation frame")
+        Assert.Equal("POSS", tag230.ID3v2Frames(2).FrameID)
 
         Add(Nothing)
-        Assert.Equal(2, tag230.ID3v2Frames.Count)
+        Assert.Equal(3, tag230.ID3v2Frames.Count)
     End Sub
 
 End Class
