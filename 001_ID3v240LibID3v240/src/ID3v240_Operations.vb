@@ -864,6 +864,7 @@ Friend Class TermsOfUseOperation
 End Class
 #End Region
 
+
 #Region "Event timing codes"
 Friend Class EventTimingCodesOperation
     Inherits ID3v2FrameOperation
