@@ -26,9 +26,7 @@ Module BinaryReaderExtensions
         bytes = _BinaryReader.ReadBytes(10)
 
         'Convert the byte array to a memory stream.
-        Dim stream As New MemoryStream(bytes)
-
-        Return stream
+        Return New MemoryStream(bytes)
 
     End Function
 
@@ -42,12 +40,9 @@ Module BinaryReaderExtensions
 
         bytes = _BinaryReader.ReadBytes(3)
 
-        Dim idString As String
         ' Encoding.ASCII decodes bytes above 127 as "?". A non-ASCII identifier therefore
         ' comes back altered instead of throwing.
-        idString = EncodingConvert(Encoding.ASCII, Encoding.Default, bytes)
-
-        Return idString
+        Return EncodingConvert(Encoding.ASCII, Encoding.Default, bytes)
 
     End Function
 
@@ -56,10 +51,8 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadMajorVersion(ByVal _BinaryReader As BinaryReader) As Byte
 
-        Dim version As Byte
         ' Unlike ReadBytes, ReadByte throws EndOfStreamException when no byte remains.
-        version = _BinaryReader.ReadByte()
-        Return version
+        Return _BinaryReader.ReadByte()
 
     End Function
 
@@ -68,9 +61,7 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadRevisionNumber(ByVal _BinaryReader As BinaryReader) As Byte
 
-        Dim _RevisionNumber As Byte
-        _RevisionNumber = _BinaryReader.ReadByte()
-        Return _RevisionNumber
+        Return _BinaryReader.ReadByte()
 
     End Function
 
@@ -84,8 +75,7 @@ Module BinaryReaderExtensions
         bytes = _BinaryReader.ReadBytes(1)
         ' BitArray index 0 is the least significant bit of the byte. The flag in bit 7, the
         ' most significant, is therefore flags(7).
-        Dim flags As New BitArray(bytes)
-        Return flags
+        Return New BitArray(bytes)
 
     End Function
 
@@ -112,10 +102,7 @@ Module BinaryReaderExtensions
         ' When the stream ends first, ReadBytes returns fewer bytes than asked without
         ' throwing. The stream can then be shorter than the size given in the header. A
         ' negative size throws.
-        Dim bytes As Byte() = _BinaryReader.ReadBytes(_ID3v2Size)
-        Dim stream As New MemoryStream(bytes)
-
-        Return stream
+        Return New MemoryStream(_BinaryReader.ReadBytes(_ID3v2Size))
 
     End Function
 
@@ -139,8 +126,7 @@ Module BinaryReaderExtensions
     <Extension()> Public Function ReadNumberOfFlagBytes(ByVal _BinaryReader As BinaryReader)
 
         ' No return type is declared, so the byte is returned boxed as Object.
-        Dim bytes = CByte(_BinaryReader.ReadByte())
-        Return bytes
+        Return _BinaryReader.ReadByte()
 
     End Function
 
@@ -150,8 +136,7 @@ Module BinaryReaderExtensions
     <Extension()> Public Function ReadExtendedFlags(ByVal _BinaryReader As BinaryReader)
 
         ' The byte is returned boxed as Object, as in ReadNumberOfFlagBytes.
-        Dim flag = CByte(_BinaryReader.ReadByte())
-        Return flag
+        Return _BinaryReader.ReadByte()
 
     End Function
 
@@ -163,10 +148,7 @@ Module BinaryReaderExtensions
         Dim bytes(2) As Byte
         bytes = _BinaryReader.ReadBytes(3)
 
-        Dim idString As String
-
-        idString = EncodingConvert(Encoding.ASCII, Encoding.Default, bytes)
-        Return idString
+        Return EncodingConvert(Encoding.ASCII, Encoding.Default, bytes)
 
     End Function
 
@@ -178,8 +160,7 @@ Module BinaryReaderExtensions
 
         Dim headerBytes(9) As Byte
         headerBytes = _BinaryReader.ReadBytes(10)
-        Dim headerStream As New MemoryStream(headerBytes)
-        Return headerStream
+        Return New MemoryStream(headerBytes)
 
     End Function
 
@@ -203,9 +184,9 @@ Module BinaryReaderExtensions
             ' "FrameID".
             regExpValidator.Validate(idString)
         Catch ex As ArgumentException
-            Dim rfide As New ReadFrameIDException()
-            rfide.Data.Add("FrameID", idString)
-            Throw rfide
+            Dim frameIDException As New ReadFrameIDException()
+            frameIDException.Data.Add("FrameID", idString)
+            Throw frameIDException
         End Try
 
         Return idString
@@ -242,11 +223,10 @@ Module BinaryReaderExtensions
         'Assigning the array bytes from the parent array.
         flagBytes = _BinaryReader.ReadBytes(2)
         'Creating a new bit array od two bytes.
-        Dim flags As New BitArray(flagBytes)
         ' Indices 0 to 7 hold the status byte and 8 to 15 the format byte, each starting from
         ' its least significant bit. Example: a status byte of 40 hex sets flags(6), and a
         ' format byte of 01 sets flags(8).
-        Return flags
+        Return New BitArray(flagBytes)
 
     End Function
 
@@ -256,9 +236,7 @@ Module BinaryReaderExtensions
     <Extension()> Public Function ReadField(ByVal _BinaryReader As BinaryReader, ByVal _Size As Integer) As MemoryStream
 
         ' As in ReadID3v2Body, the stream is shorter than _Size if the data ends early.
-        Dim fieldBytes As Byte() = _BinaryReader.ReadBytes(_Size)
-        Dim fieldStream As New MemoryStream(fieldBytes) 'Create stream and assign array.
-        Return fieldStream 'Return stream.
+        Return New MemoryStream(_BinaryReader.ReadBytes(_Size))
 
     End Function
 
@@ -278,11 +256,8 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadIdentifier(ByVal _BinaryReader As BinaryReader) As Byte()
 
-        ' The 64-byte array is discarded. The result holds all remaining bytes, however many
-        ' there are.
-        Dim bytes(63) As Byte
-        bytes = ReadToEnd(_BinaryReader)
-        Return bytes
+        ' The result holds all remaining bytes, however many there are.
+        Return ReadToEnd(_BinaryReader)
 
     End Function
 
@@ -346,9 +321,7 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadCDTOC(ByVal _BinaryReader As BinaryReader) As Byte()
 
-        Dim bytes As Byte()
-        bytes = ReadToEnd(_BinaryReader)
-        Return bytes
+        Return ReadToEnd(_BinaryReader)
 
     End Function
 
@@ -431,9 +404,7 @@ Module BinaryReaderExtensions
 
         Dim bytes(2) As Byte
         bytes = _BinaryReader.ReadBytes(3)
-        Dim wew As Byte()
-        wew = Encoding.Convert(Encoding.ASCII, Encoding.Default, bytes)
-        Return Encoding.Default.GetString(wew)
+        Return Encoding.Default.GetString(Encoding.Convert(Encoding.ASCII, Encoding.Default, bytes))
 
     End Function
 
@@ -688,8 +659,7 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadEncapsulatedObject(ByVal _BinaryReader As BinaryReader) As Byte()
 
-        Dim encapsulatedObject = ReadToEnd(_BinaryReader)
-        Return encapsulatedObject
+        Return ReadToEnd(_BinaryReader)
 
     End Function
 
@@ -800,9 +770,7 @@ Module BinaryReaderExtensions
 
         Dim bytes(3) As Byte
         bytes = _BinaryReader.ReadBytes(4)
-        Dim FrameIdentifier As String = EncodingConvert(Encoding.ASCII, Encoding.Default, bytes)
-
-        Return FrameIdentifier
+        Return EncodingConvert(Encoding.ASCII, Encoding.Default, bytes)
 
     End Function
 
@@ -904,9 +872,7 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadSellerLogo(ByVal _BinaryReader As BinaryReader) As Byte()
 
-        Dim bytes As Byte()
-        bytes = ReadToEnd(_BinaryReader)
-        Return bytes
+        Return ReadToEnd(_BinaryReader)
 
     End Function
 
@@ -924,9 +890,7 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadEncryptionData(ByVal _BinaryReader As BinaryReader) As Byte()
 
-        Dim bytes As Byte()
-        bytes = ReadToEnd(_BinaryReader)
-        Return bytes
+        Return ReadToEnd(_BinaryReader)
 
     End Function
 
@@ -944,9 +908,7 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadGroupDependentData(ByVal _BinaryReader As BinaryReader) As Byte()
 
-        Dim bytes As Byte()
-        bytes = ReadToEnd(_BinaryReader)
-        Return bytes
+        Return ReadToEnd(_BinaryReader)
 
     End Function
 
@@ -955,9 +917,7 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadThePrivateData(ByVal _BinaryReader As BinaryReader) As Byte()
 
-        Dim bytes As Byte()
-        bytes = ReadToEnd(_BinaryReader)
-        Return bytes
+        Return ReadToEnd(_BinaryReader)
 
     End Function
 
@@ -966,9 +926,7 @@ Module BinaryReaderExtensions
     ''' </summary>
     <Extension()> Public Function ReadSignature(ByVal _BinaryReader As BinaryReader) As Byte()
 
-        Dim bytes As Byte()
-        bytes = ReadToEnd(_BinaryReader)
-        Return bytes
+        Return ReadToEnd(_BinaryReader)
 
     End Function
 
@@ -1060,10 +1018,10 @@ Module BinaryReaderExtensions
     ''' <remarks></remarks>
     <Extension()> Public Function ReadPadding(ByVal _BinaryReader As BinaryReader) As Integer
 
-        Dim position = _BinaryReader.BaseStream
+        Dim stream = _BinaryReader.BaseStream
         ' This only measures. The stream position does not move, so the padding bytes are
         ' still unread afterwards. The Long difference is narrowed to Integer on return.
-        Return position.Length - position.Position
+        Return stream.Length - stream.Position
 
     End Function
 
@@ -1080,10 +1038,8 @@ Module BinaryReaderExtensions
         ' Everything left is loaded into memory at once. As in ReadToEnd, CInt overflows past
         ' Integer.MaxValue bytes.
         bytes = _BinaryReader.ReadBytes(CInt(_BinaryReader.BaseStream.Length - _BinaryReader.BaseStream.Position))
-        'Converting the byte array to a Stream.
-        Dim data As New MemoryStream(bytes)
-        'Returning the stream.
-        Return data
+        'Converting the byte array to a Stream and returning it.
+        Return New MemoryStream(bytes)
 
     End Function
 
@@ -1101,9 +1057,7 @@ Module BinaryReaderExtensions
         'Encoding the byte array.
         Dim encodedIdentifier() As Byte = Encoding.Convert(_SourceEncoding, _DestinationEncoding, _Bytes)
         'Encoding converting the byte array to a string and returning it.
-        Dim identifier As String = _DestinationEncoding.GetString(encodedIdentifier)
-
-        Return identifier
+        Return _DestinationEncoding.GetString(encodedIdentifier)
 
     End Function
 
@@ -1314,12 +1268,10 @@ Module BinaryReaderExtensions
     Private Function ReadToEnd(ByVal _BinaryReader As BinaryReader) As Byte()
 
         'Creating a new array and assigning it all bytes from current to end stream.
-        Dim position = _BinaryReader.BaseStream
-        Dim bytes As Byte()
+        Dim stream = _BinaryReader.BaseStream
         ' CInt throws OverflowException if more than Integer.MaxValue bytes remain. At the end
         ' of the stream this returns an empty array.
-        bytes = _BinaryReader.ReadBytes(CInt(position.Length - position.Position))
-        Return bytes
+        Return _BinaryReader.ReadBytes(CInt(stream.Length - stream.Position))
 
     End Function
 

@@ -122,8 +122,8 @@ Friend Module BinaryWriterExtensions
 		_BinaryWriter.Write(_MPEGFramesBetweenReferenceBytes)
 	End Sub
 	<Extension()> Public Sub WriteBytesBetweenReference(ByVal _BinaryWriter As BinaryWriter, ByVal _BytesBetweenReference As Integer)
-		Dim _BytesBetweenReferenceUInt16 As UInt32 = CType(_BytesBetweenReference, UInt32)
-		Dim _BytesBetweenReferenceBytes(3) As Byte : _BytesBetweenReferenceBytes = BitConverter.GetBytes(_BytesBetweenReferenceUInt16)
+		Dim _BytesBetweenReferenceUInt32 As UInt32 = CType(_BytesBetweenReference, UInt32)
+		Dim _BytesBetweenReferenceBytes(3) As Byte : _BytesBetweenReferenceBytes = BitConverter.GetBytes(_BytesBetweenReferenceUInt32)
 		Dim _BytesBetweenReferenceBytes24bit As New List(Of Byte)
 		_BytesBetweenReferenceBytes24bit.AddRange(_BytesBetweenReferenceBytes)
 		' This uses the same three-byte big-endian layout as WriteInteger24, so the top byte
@@ -133,8 +133,8 @@ Friend Module BinaryWriterExtensions
 		_BinaryWriter.Write(_BytesBetweenReferenceBytes24bit.ToArray)
 	End Sub
 	<Extension()> Public Sub WriteMillisecondsBetweenReference(ByVal _BinaryWriter As BinaryWriter, ByVal _MillisecondsBetweenReference As Integer)
-		Dim _MillisecondsBetweenReferenceUInt16 As UInt32 = CType(_MillisecondsBetweenReference, UInt32)
-		Dim _MillisecondsBetweenReferenceBytes(3) As Byte : _MillisecondsBetweenReferenceBytes = BitConverter.GetBytes(_MillisecondsBetweenReferenceUInt16)
+		Dim _MillisecondsBetweenReferenceUInt32 As UInt32 = CType(_MillisecondsBetweenReference, UInt32)
+		Dim _MillisecondsBetweenReferenceBytes(3) As Byte : _MillisecondsBetweenReferenceBytes = BitConverter.GetBytes(_MillisecondsBetweenReferenceUInt32)
 		Dim _MillisecondsBetweenReferenceBytes24bit As New List(Of Byte)
 		_MillisecondsBetweenReferenceBytes24bit.AddRange(_MillisecondsBetweenReferenceBytes)
 		' This uses the same three-byte big-endian layout as WriteInteger24.
@@ -444,7 +444,7 @@ Friend Module BinaryWriterExtensions
 	End Sub
 
 
-#Region "16xx"
+#Region "General Purpose Code"
 	''' <summary>Converts a 32-bit unsigned integer to a 4-byte synchsafe integer (7 bits per byte, most significant byte first).</summary>
 	Private Function WriteSynchsafeIntegers(ByVal _Value As UInt32) As Byte()
 		' Four bytes of seven bits hold 28 bits, so any value above 268435455 cannot be
@@ -478,7 +478,7 @@ Friend Module BinaryWriterExtensions
 				_StringBytesWithTerminationList.AddRange(System.Text.Encoding.Convert(_Source, _Destination, _Source.GetBytes(_String)))
 				' ISO-8859-1 and UTF-8 text ends with a single zero byte. An empty string
 				' still writes that terminator.
-				_StringBytesWithTerminationList.Add(CType(0, Byte))
+				_StringBytesWithTerminationList.Add(0)
 				_StringBytes = _StringBytesWithTerminationList.ToArray
 			Case TextEncodingDescriptionByte.UTF_16, TextEncodingDescriptionByte.UTF_16BE
 				Dim _Destination As Encoding = If(_TextEncoding = TextEncodingDescriptionByte.UTF_16, System.Text.Encoding.Unicode, System.Text.Encoding.BigEndianUnicode)
@@ -486,20 +486,20 @@ Friend Module BinaryWriterExtensions
 				' FF FE is the byte order mark for little-endian UTF-16, which is the order
 				' Encoding.Unicode produces. UTF-16BE is written big-endian with no byte order mark.
 				If _TextEncoding = TextEncodingDescriptionByte.UTF_16 Then
-					_StringBytesWithTerminationList.Add(CType(255, Byte))
-					_StringBytesWithTerminationList.Add(CType(254, Byte))
+					_StringBytesWithTerminationList.Add(255)
+					_StringBytesWithTerminationList.Add(254)
 				End If
 				_StringBytesWithTerminationList.AddRange(System.Text.Encoding.Convert(_Source, _Destination, _Source.GetBytes(_String)))
 				' UTF-16 text ends with two zero bytes, so the terminator is one whole code
 				' unit.
-				_StringBytesWithTerminationList.Add(CType(0, Byte))
-				_StringBytesWithTerminationList.Add(CType(0, Byte))
+				_StringBytesWithTerminationList.Add(0)
+				_StringBytesWithTerminationList.Add(0)
 				_StringBytes = _StringBytesWithTerminationList.ToArray
 			Case TextEncodingDescriptionByte.UTF_8
 				Dim _Destination As Encoding = System.Text.Encoding.UTF8
 				Dim _StringBytesWithTerminationList As New List(Of Byte)
 				_StringBytesWithTerminationList.AddRange(System.Text.Encoding.Convert(_Source, _Destination, _Source.GetBytes(_String)))
-				_StringBytesWithTerminationList.Add(CType(0, Byte))
+				_StringBytesWithTerminationList.Add(0)
 				_StringBytes = _StringBytesWithTerminationList.ToArray
 			Case Else
 				_StringBytes = Nothing

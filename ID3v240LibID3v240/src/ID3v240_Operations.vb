@@ -325,9 +325,9 @@ Friend Class MusicCDIdentifierOperation
         Dim MusicCDIdentifier As MusicCDIdentifier = _ID3v2Frame
 
         Dim MemoryStream As New MemoryStream
-        Dim BinarWriter As New BinaryWriter(MemoryStream)
+        Dim BinaryWriter As New BinaryWriter(MemoryStream)
 
-        BinarWriter.WriteCDTOC(MusicCDIdentifier.CDTOC)
+        BinaryWriter.WriteCDTOC(MusicCDIdentifier.CDTOC)
 
         Return MemoryStream
     End Function

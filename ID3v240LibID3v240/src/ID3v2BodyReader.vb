@@ -47,10 +47,10 @@ Friend Class ID3v2BodyReader
             _ID3v2FrameOperation.SetFrameHeader(_FrameHeader)
 
             'Create memory stream.
-            Dim _MemorySteam = _BinaryReader.ReadField(_FrameHeader.Size)
+            Dim _FieldStream = _BinaryReader.ReadField(_FrameHeader.Size)
 
             'Read ID3v2Frame.
-            _ID3v2Frame = _ID3v2FrameOperation.ReadField(_MemorySteam)
+            _ID3v2Frame = _ID3v2FrameOperation.ReadField(_FieldStream)
 
             'Add to collection.
             _ID3v2Frames.Add(_ID3v2Frame)
@@ -70,8 +70,7 @@ Friend Class ID3v2BodyReader
     End Function
 
     Public Function ReadPadding() As Integer
-        Dim _Padding = _BinaryReader.ReadPadding
-        Return _Padding
+        Return _BinaryReader.ReadPadding
     End Function
 
 End Class

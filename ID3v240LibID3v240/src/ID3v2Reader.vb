@@ -16,9 +16,7 @@ Public Class ID3v2Reader
     Public Overridable Function Read() As ID3v2
         Dim binaryReader As New IO.BinaryReader(_Stream)
 
-        Dim tenBytes(9) As Byte
-        tenBytes = binaryReader.ReadBytes(10)
-        Dim _ID3v2HeaderReader As New ID3v2HeaderReader(tenBytes)
+        Dim _ID3v2HeaderReader As New ID3v2HeaderReader(binaryReader.ReadBytes(10))
         Dim _Header As ID3v2Header = _ID3v2HeaderReader.Read()
         ' ReadBytes returns a shorter array rather than failing if the stream ends early.
         Dim body() As Byte = binaryReader.ReadBytes(_Header.ID3v2Size)

@@ -25,7 +25,7 @@ Public Enum TypeOfEvent As Byte
     ThemeEnd
     Profanity
     ProfanityEnd
-    AudioEnd = CType(&HFD, Byte)
-    AudioFileEnds = CType(&HFE, Byte)
-    OneMoreByteOfEventsFollows = CType(&HFF, Byte)
+    AudioEnd = &HFD
+    AudioFileEnds = &HFE
+    OneMoreByteOfEventsFollows = &HFF
 End Enum
