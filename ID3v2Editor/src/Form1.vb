@@ -263,15 +263,15 @@ Public Class Form1
             DeleteToolStripMenuItem.Enabled = False
         Else
             '型の取得
-            Dim _GetType As Type = TreeView1.SelectedNode.Tag.GetType
+            Dim _TagType As Type = TreeView1.SelectedNode.Tag.GetType
             ' The type checks use IsSubclassOf, so only concrete frame types derived from
             ' ID3v2Frame enable Delete. The frames collection node allows Add only, and any other
             ' node allows neither.
             Select Case True
-                Case True = _GetType.IsSubclassOf(_ID3v230FrameType), True = _GetType.IsSubclassOf(_ID3v240FrameType)
+                Case True = _TagType.IsSubclassOf(_ID3v230FrameType), True = _TagType.IsSubclassOf(_ID3v240FrameType)
                     AddToolStripMenuItem.Enabled = True
                     DeleteToolStripMenuItem.Enabled = True
-                Case True = (_GetType Is _ID3v230FramesType), True = (_GetType Is _ID3v240FramesType)
+                Case True = (_TagType Is _ID3v230FramesType), True = (_TagType Is _ID3v240FramesType)
                     AddToolStripMenuItem.Enabled = True
                     DeleteToolStripMenuItem.Enabled = False
                 Case Else
@@ -298,12 +298,12 @@ Public Class Form1
             If Not Form2.TreeNode Is Nothing Then
                 'Index
                 Dim _Index As Integer = If(_IsFramesNode, 0, TreeView1.SelectedNode.Index + 1)
-                'Spring node
-                Dim _SpringNode As TreeNode = Form2.TreeNode
+                'New node
+                Dim _NewNode As TreeNode = Form2.TreeNode
                 'Parent nodes
                 Dim _ParentNode As TreeNode = If(_IsFramesNode, TreeView1.SelectedNode, TreeView1.SelectedNode.Parent)
                 '追加
-                _ParentNode.Nodes.Insert(_Index, _SpringNode)
+                _ParentNode.Nodes.Insert(_Index, _NewNode)
                 Select Case Form2.Mode
                     Case Form2.DialogMode.ID3v230
                         'ID3v2.3.0
@@ -313,8 +313,8 @@ Public Class Form1
                         Dim _ID3v230FramesCollection As ID3v2Lib.ID3v2_30.ID3v2Frames = _ParentNode.Tag
                         'Frames collection index
                         _ID3v230FramesIndex = If(_IsFramesNode, 0, _ID3v230FramesCollection.IndexOf(TreeView1.SelectedNode.Tag) + 1)
-                        'Spring node
-                        Dim _ID3v230Frame As ID3v2Lib.ID3v2_30.ID3v2Frame = _SpringNode.Tag
+                        'New node's frame
+                        Dim _ID3v230Frame As ID3v2Lib.ID3v2_30.ID3v2Frame = _NewNode.Tag
                         'Framesに新しいノードを挿入
                         _ID3v230FramesCollection.Insert(_ID3v230FramesIndex, _ID3v230Frame)
                     Case Form2.DialogMode.ID3v240
@@ -325,13 +325,13 @@ Public Class Form1
                         Dim _ID3v240FramesCollection As ID3v240Lib.ID3v240.ID3v2Frames = _ParentNode.Tag
                         'Frames collection index
                         _ID3v240FramesIndex = If(_IsFramesNode, 0, _ID3v240FramesCollection.IndexOf(TreeView1.SelectedNode.Tag) + 1)
-                        'Spring node
-                        Dim _ID3v240Frame As ID3v240Lib.ID3v240.ID3v2Frame = _SpringNode.Tag
+                        'New node's frame
+                        Dim _ID3v240Frame As ID3v240Lib.ID3v240.ID3v2Frame = _NewNode.Tag
                         'Framesに新しいノードを挿入
                         _ID3v240FramesCollection.Insert(_ID3v240FramesIndex, _ID3v240Frame)
                 End Select
                 '選択
-                TreeView1.SelectedNode = _SpringNode
+                TreeView1.SelectedNode = _NewNode
             End If
         End If
     End Sub

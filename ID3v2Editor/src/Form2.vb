@@ -291,174 +291,174 @@ Public Class Form2
     ''' </summary>
     Private Sub CreateTreeNodeID3v230(ByVal _ID3v2FrameString As String)
 
-        Dim id3v2FrameTreeNode As ID3v2Lib.ID3v2_30.ID3v2Frame
+        Dim id3v2Frame As ID3v2Lib.ID3v2_30.ID3v2Frame
 
         ' Text with no Case label, including every grouping heading, reaches Case Else. That
         ' clears the result, so selecting a heading after a frame discards the earlier choice.
         Select Case _ID3v2FrameString
             Case "Unique file identifier"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.UniqueFileIdentifier()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.UniqueFileIdentifier()
             Case "Album/Movie/Show title"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.AlbumOrMovieOrShowTitle()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.AlbumOrMovieOrShowTitle()
             Case "BPM (beats per minute)"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.BPM()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.BPM()
             Case "Composer"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.Composers()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.Composers()
             Case "Content type"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.ContentTypeFrame()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.ContentTypeFrame()
             Case "Copyright message"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.CopyrightMessage()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.CopyrightMessage()
             Case "Date"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.DateFrame()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.DateFrame()
             Case "Playlist delay"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.PlaylistDelay()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.PlaylistDelay()
             Case "Encoded by"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.EncodedBy()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.EncodedBy()
             Case "Lyricist/Text writer"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.LyricistsOrTextWriters()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.LyricistsOrTextWriters()
             Case "File type"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.FileType()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.FileType()
             Case "Time"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.Time()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.Time()
             Case "Content group description"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.ContentGroupDescription()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.ContentGroupDescription()
             Case "Title/songname/content description"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.TitleOrSongnameOrContentDescription()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.TitleOrSongnameOrContentDescription()
             Case "Subtitle/Description refinement"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.SubtitleOrDescriptionRefinement()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.SubtitleOrDescriptionRefinement()
             Case "Initial key"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.InitialKey()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.InitialKey()
             Case "Language(s)"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.Languages()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.Languages()
             Case "Length"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.Length()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.Length()
             Case "Media type"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.MediaType()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.MediaType()
             Case "Original album/movie/show title"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.OriginalAlbumOrMovieOrShowTitle()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.OriginalAlbumOrMovieOrShowTitle()
             Case "Original filename"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.OriginalFilename()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.OriginalFilename()
             Case "Original lyricist(s)/text writer(s)"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.OriginalLyricistsOrTextWriters()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.OriginalLyricistsOrTextWriters()
             Case "Original artist(s)/performer(s)"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.OriginalArtistsOrPerformers()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.OriginalArtistsOrPerformers()
             Case "Original release year"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.OriginalReleaseYear()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.OriginalReleaseYear()
             Case "File owner/licensee"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.FileOwnerOrLicensee()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.FileOwnerOrLicensee()
             Case "Lead performer(s)/Soloist(s)"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.LeadArtistsOrLeadPerformersOrSoloistsOrPerformingGroup()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.LeadArtistsOrLeadPerformersOrSoloistsOrPerformingGroup()
             Case "Band/orchestra/accompaniment"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.BandOrOrchestraOrAccompaniment()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.BandOrOrchestraOrAccompaniment()
             Case "Conductor/performer refinement"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.Conductor()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.Conductor()
             Case "Interpreted, remixed, or otherwise modified by"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.InterpretedRemixedOrOtherwiseModifiedBy()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.InterpretedRemixedOrOtherwiseModifiedBy()
             Case "Part of a set"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.PartOfASet()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.PartOfASet()
             Case "Publisher"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.Publisher()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.Publisher()
             Case "Track number/Position in set"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.TrackNumberOrPositionInSet()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.TrackNumberOrPositionInSet()
             Case "Recording dates"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.RecordingDates()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.RecordingDates()
             Case "Internet radio station name"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.InternetRadioStationName()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.InternetRadioStationName()
             Case "Internet radio station owner"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.InternetRadioStationOwner()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.InternetRadioStationOwner()
             Case "Size"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.Size()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.Size()
             Case "ISRC (international standard recording code)"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.ISRC()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.ISRC()
             Case "Software/Hardware and settings used for encoding"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.SoftwareOrHardwareAndSettingsUsedForEncoding()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.SoftwareOrHardwareAndSettingsUsedForEncoding()
             Case "Year"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.Year()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.Year()
             Case "User defined text information frame"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.UserDefinedTextInformationFrame()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.UserDefinedTextInformationFrame()
             Case "Commercial information"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.CommercialInformation()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.CommercialInformation()
             Case "Copyright/Legal information"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.CopyrightOrLegalInformation()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.CopyrightOrLegalInformation()
             Case "Official audio file webpage"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.OfficialAudioFileWebpage()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.OfficialAudioFileWebpage()
             Case "Official artist/performer webpage"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.OfficialArtistOrPerformerWebpage()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.OfficialArtistOrPerformerWebpage()
             Case "Official audio source webpage"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.OfficialAudioSourceWebpage()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.OfficialAudioSourceWebpage()
             Case "Official internet radio station homepage"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.OfficialInternetRadioStationHomepage()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.OfficialInternetRadioStationHomepage()
             Case "Payment"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.Payment()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.Payment()
             Case "Publishers official webpage"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.PublishersOfficialWebpage()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.PublishersOfficialWebpage()
             Case "User defined URL link frame"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.UserDefinedURLLinkFrame()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.UserDefinedURLLinkFrame()
             Case "Involved people list"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.InvolvedPeopleList()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.InvolvedPeopleList()
             Case "Music CD identifier"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.MusicCDIdentifier()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.MusicCDIdentifier()
             Case "Event timing codes"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.EventTimingCodes()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.EventTimingCodes()
             Case "MPEG location lookup table"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.MPEGLocationLookupTable()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.MPEGLocationLookupTable()
             Case "Synchronized tempo codes"
                 ' The label keeps the "Synchronized" spelling of the 2.3 tree, even though the
                 ' class name uses "Synchronised".
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.SynchronisedTempoCodes()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.SynchronisedTempoCodes()
             Case "Unsychronized lyric/text transcription"
                 ' The label keeps the tree text "Unsychronized" letter for letter. Correcting the
                 ' spelling in only one place would send this frame to Case Else.
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.UnsychronisedLyricsOrTextTranscription()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.UnsychronisedLyricsOrTextTranscription()
             Case "Synchronized lyric/text"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.SynchronisedLyricsOrText()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.SynchronisedLyricsOrText()
             Case "Comments"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.Comments()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.Comments()
             Case "Relative volume adjustment"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.RelativeVolumeAdjustment()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.RelativeVolumeAdjustment()
             Case "Equalization"
                 ' The label uses "Equalization" as in the 2.3 tree, while the class is
                 ' Equalisation.
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.Equalisation()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.Equalisation()
             Case "Reverb"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.Reverb()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.Reverb()
             Case "Attached picture"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.AttachedPicture()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.AttachedPicture()
             Case "General encapsulated object"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.GeneralEncapsulatedObject()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.GeneralEncapsulatedObject()
             Case "Play counter"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.PlayCounter()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.PlayCounter()
             Case "Popularimeter"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.Popularimeter()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.Popularimeter()
             Case "Recommended buffer size"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.RecommendedBufferSize()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.RecommendedBufferSize()
             Case "Audio encryption"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.AudioEncryption()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.AudioEncryption()
             Case "Linked information"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.LinkedInformation()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.LinkedInformation()
             Case "Position synchronisation frame"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.PositionSynchronisationFrame()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.PositionSynchronisationFrame()
             Case "Terms of use"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.TermsOfUseFrame()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.TermsOfUseFrame()
             Case "Ownership frame"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.OwnershipFrame()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.OwnershipFrame()
             Case "Commercial frame"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.CommercialFrame()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.CommercialFrame()
             Case "Encryption method registration"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.EncryptionMethodRegistration()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.EncryptionMethodRegistration()
             Case "Group identification registration"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.GroupIdentificationRegistration()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.GroupIdentificationRegistration()
             Case "Private frame"
-                id3v2FrameTreeNode = New ID3v2Lib.ID3v2_30.PrivateFrame()
+                id3v2Frame = New ID3v2Lib.ID3v2_30.PrivateFrame()
             ' Frame stays Nothing so that the code below clears _TreeNode and does not keep a
             ' stale result.
             Case Else
-                id3v2FrameTreeNode = Nothing
+                id3v2Frame = Nothing
         End Select
 
         ' A new frame object is created on every selection. Selecting the same node twice yields
         ' two distinct frames, and only the last is kept.
-        If id3v2FrameTreeNode Is Nothing Then
+        If id3v2Frame Is Nothing Then
             _TreeNode = Nothing
         Else
             ' Clone copies the node with its children, so the returned node belongs to no tree. A
@@ -468,7 +468,7 @@ Public Class Form2
             _TreeNode = DirectCast(TreeView1.SelectedNode.Clone, TreeNode)
             ' The frame goes on the clone only. Nodes in TreeView1 keep an empty Tag, and
             ' reselecting one always starts from a fresh frame.
-            _TreeNode.Tag = id3v2FrameTreeNode
+            _TreeNode.Tag = id3v2Frame
         End If
 
     End Sub
@@ -479,195 +479,195 @@ Public Class Form2
     ''' </summary>
     Private Sub CreateTreeNodeID3v240(ByVal _ID3v2FrameString As String)
 
-        Dim id3v2FrameTreeNode As ID3v240Lib.ID3v240.ID3v2Frame
+        Dim id3v2Frame As ID3v240Lib.ID3v240.ID3v2Frame
 
         ' As in the 2.3 mapping, grouping headings and any text without a label fall to Case Else
         ' and clear the result.
         Select Case _ID3v2FrameString
             Case "Unique file identifier"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.UniqueFileIdentifier()
+                id3v2Frame = New ID3v240Lib.ID3v240.UniqueFileIdentifier()
             Case "Content group description"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.ContentGroupDescription()
+                id3v2Frame = New ID3v240Lib.ID3v240.ContentGroupDescription()
             Case "Title/songname/content description"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.TitleOrSongnameOrContentDescription()
+                id3v2Frame = New ID3v240Lib.ID3v240.TitleOrSongnameOrContentDescription()
             Case "Subtitle/Description refinement"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.SubtitleOrDescriptionRefinement()
+                id3v2Frame = New ID3v240Lib.ID3v240.SubtitleOrDescriptionRefinement()
             Case "Album/Movie/Show title"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.AlbumOrMovieOrShowTitle()
+                id3v2Frame = New ID3v240Lib.ID3v240.AlbumOrMovieOrShowTitle()
             Case "Original album/movie/show title"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.OriginalAlbumOrMovieOrShowTitle()
+                id3v2Frame = New ID3v240Lib.ID3v240.OriginalAlbumOrMovieOrShowTitle()
             Case "Track number/Position in set"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.TrackNumberOrPositionInSet()
+                id3v2Frame = New ID3v240Lib.ID3v240.TrackNumberOrPositionInSet()
             Case "Part of a set"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.PartOfASet()
+                id3v2Frame = New ID3v240Lib.ID3v240.PartOfASet()
             Case "Set subtitle"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.SetSubtitle()
+                id3v2Frame = New ID3v240Lib.ID3v240.SetSubtitle()
             Case "ISRC (international standard recording code)"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.ISRC()
+                id3v2Frame = New ID3v240Lib.ID3v240.ISRC()
             Case "Lead performer(s)/Soloist(s)"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.LeadPerformersOrSoloists()
+                id3v2Frame = New ID3v240Lib.ID3v240.LeadPerformersOrSoloists()
             Case "Band/orchestra/accompaniment"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.BandOrOrchestraOrAccompaniment()
+                id3v2Frame = New ID3v240Lib.ID3v240.BandOrOrchestraOrAccompaniment()
             Case "Conductor/performer refinement"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.ConductorOrPerformerRefinement()
+                id3v2Frame = New ID3v240Lib.ID3v240.ConductorOrPerformerRefinement()
             Case "Interpreted, remixed, or otherwise modified by"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.InterpretedRemixedOrOtherwiseModifiedBy()
+                id3v2Frame = New ID3v240Lib.ID3v240.InterpretedRemixedOrOtherwiseModifiedBy()
             Case "Original artist(s)/performer(s)"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.OriginalArtistsOrPerformers()
+                id3v2Frame = New ID3v240Lib.ID3v240.OriginalArtistsOrPerformers()
             Case "Lyricist/Text writer"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.LyricistOrTextWriter()
+                id3v2Frame = New ID3v240Lib.ID3v240.LyricistOrTextWriter()
             Case "Original lyricist(s)/text writer(s)"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.OriginalLyricistsOrTextWriters()
+                id3v2Frame = New ID3v240Lib.ID3v240.OriginalLyricistsOrTextWriters()
             Case "Composer"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.Composer()
+                id3v2Frame = New ID3v240Lib.ID3v240.Composer()
             Case "Musician credits list"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.MusicianCreditsList()
+                id3v2Frame = New ID3v240Lib.ID3v240.MusicianCreditsList()
             Case "Involved people list"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.InvolvedPeopleList()
+                id3v2Frame = New ID3v240Lib.ID3v240.InvolvedPeopleList()
             Case "Encoded by"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.EncodedBy()
+                id3v2Frame = New ID3v240Lib.ID3v240.EncodedBy()
             Case "BPM (beats per minute)"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.BPM()
+                id3v2Frame = New ID3v240Lib.ID3v240.BPM()
             Case "Length"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.Length()
+                id3v2Frame = New ID3v240Lib.ID3v240.Length()
             Case "Initial key"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.InitialKey()
+                id3v2Frame = New ID3v240Lib.ID3v240.InitialKey()
             Case "Language(s)"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.Languages()
+                id3v2Frame = New ID3v240Lib.ID3v240.Languages()
             Case "Content type"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.ContentType()
+                id3v2Frame = New ID3v240Lib.ID3v240.ContentType()
             Case "File type"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.FileType()
+                id3v2Frame = New ID3v240Lib.ID3v240.FileType()
             Case "Media type"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.MediaType()
+                id3v2Frame = New ID3v240Lib.ID3v240.MediaType()
             Case "Mood"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.Mood()
+                id3v2Frame = New ID3v240Lib.ID3v240.Mood()
             Case "Copyright message"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.CopyrightMessage()
+                id3v2Frame = New ID3v240Lib.ID3v240.CopyrightMessage()
             Case "Produced notice"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.ProducedNotice()
+                id3v2Frame = New ID3v240Lib.ID3v240.ProducedNotice()
             Case "Publisher"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.Publisher()
+                id3v2Frame = New ID3v240Lib.ID3v240.Publisher()
             Case "File owner/licensee"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.FileOwnerOrLicensee()
+                id3v2Frame = New ID3v240Lib.ID3v240.FileOwnerOrLicensee()
             Case "Internet radio station name"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.InternetRadioStationName()
+                id3v2Frame = New ID3v240Lib.ID3v240.InternetRadioStationName()
             Case "Internet radio station owner"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.InternetRadioStationOwner()
+                id3v2Frame = New ID3v240Lib.ID3v240.InternetRadioStationOwner()
             Case "Original filename"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.OriginalFilename()
+                id3v2Frame = New ID3v240Lib.ID3v240.OriginalFilename()
             Case "Playlist delay"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.PlaylistDelay()
+                id3v2Frame = New ID3v240Lib.ID3v240.PlaylistDelay()
             Case "Encoding time"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.EncodingTime()
+                id3v2Frame = New ID3v240Lib.ID3v240.EncodingTime()
             Case "Original release time"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.OriginalReleaseTime()
+                id3v2Frame = New ID3v240Lib.ID3v240.OriginalReleaseTime()
             Case "Recording time"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.RecordingTime()
+                id3v2Frame = New ID3v240Lib.ID3v240.RecordingTime()
             Case "Release time"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.ReleaseTime()
+                id3v2Frame = New ID3v240Lib.ID3v240.ReleaseTime()
             Case "Tagging time"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.TaggingTime()
+                id3v2Frame = New ID3v240Lib.ID3v240.TaggingTime()
             Case "Software/Hardware and settings used for encoding"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.SoftwareOrHardwareAndSettingsUsedForEncoding()
+                id3v2Frame = New ID3v240Lib.ID3v240.SoftwareOrHardwareAndSettingsUsedForEncoding()
             Case "Album sort order"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.AlbumSortOrder()
+                id3v2Frame = New ID3v240Lib.ID3v240.AlbumSortOrder()
             Case "Performer sort order"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.PerformerSortOrder()
+                id3v2Frame = New ID3v240Lib.ID3v240.PerformerSortOrder()
             Case "Title sort order"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.TitleSortOrder()
+                id3v2Frame = New ID3v240Lib.ID3v240.TitleSortOrder()
             Case "User defined text information frame"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.UserDefinedTextInformationFrame()
+                id3v2Frame = New ID3v240Lib.ID3v240.UserDefinedTextInformationFrame()
             Case "Commercial information"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.CommercialInformation()
+                id3v2Frame = New ID3v240Lib.ID3v240.CommercialInformation()
             Case "Copyright/Legal information"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.CopyrightOrLegalInformation()
+                id3v2Frame = New ID3v240Lib.ID3v240.CopyrightOrLegalInformation()
             Case "Official audio file webpage"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.OfficialAudioFileWebpage()
+                id3v2Frame = New ID3v240Lib.ID3v240.OfficialAudioFileWebpage()
             Case "Official artist/performer webpage"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.OfficialArtistOrPerformerWebpage()
+                id3v2Frame = New ID3v240Lib.ID3v240.OfficialArtistOrPerformerWebpage()
             Case "Official audio source webpage"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.OfficialAudioSourceWebpage()
+                id3v2Frame = New ID3v240Lib.ID3v240.OfficialAudioSourceWebpage()
             ' The capital "I" in "Internet" matches the 2.4 tree text. The 2.3 label for the same
             ' frame is lower case.
             Case "Official Internet radio station homepage"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.OfficialInternetRadioStationHomepage()
+                id3v2Frame = New ID3v240Lib.ID3v240.OfficialInternetRadioStationHomepage()
             Case "Payment"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.Payment()
+                id3v2Frame = New ID3v240Lib.ID3v240.Payment()
             Case "Publishers official webpage"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.PublishersOfficialWebpage()
+                id3v2Frame = New ID3v240Lib.ID3v240.PublishersOfficialWebpage()
             Case "User defined URL link frame"
                 ' The class name is UserDefinedUrlLinkFrame here, against UserDefinedURLLinkFrame
                 ' in the 2.3 library.
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.UserDefinedUrlLinkFrame()
+                id3v2Frame = New ID3v240Lib.ID3v240.UserDefinedUrlLinkFrame()
             Case "Music CD identifier"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.MusicCDIdentifier()
+                id3v2Frame = New ID3v240Lib.ID3v240.MusicCDIdentifier()
             Case "Event timing codes"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.EventTimingCodes()
+                id3v2Frame = New ID3v240Lib.ID3v240.EventTimingCodes()
             Case "MPEG location lookup table"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.MPEGLocationLookupTable()
+                id3v2Frame = New ID3v240Lib.ID3v240.MPEGLocationLookupTable()
             Case "Synchronised tempo codes"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.SynchronisedTempoCodes()
+                id3v2Frame = New ID3v240Lib.ID3v240.SynchronisedTempoCodes()
             Case "Unsynchronised lyric/text transcription"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.UnsynchronisedLyricsOrTextTranscription()
+                id3v2Frame = New ID3v240Lib.ID3v240.UnsynchronisedLyricsOrTextTranscription()
             Case "Synchronised lyric/text"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.SynchronisedLyricsOrText()
+                id3v2Frame = New ID3v240Lib.ID3v240.SynchronisedLyricsOrText()
             Case "Comments"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.Comments()
+                id3v2Frame = New ID3v240Lib.ID3v240.Comments()
             Case "Relative volume adjustment (2)"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.RelativeVolumeAdjustment2()
+                id3v2Frame = New ID3v240Lib.ID3v240.RelativeVolumeAdjustment2()
             Case "Equalisation (2)"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.Equalisation2()
+                id3v2Frame = New ID3v240Lib.ID3v240.Equalisation2()
             Case "Reverb"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.Reverb()
+                id3v2Frame = New ID3v240Lib.ID3v240.Reverb()
             Case "Attached picture"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.AttachedPicture()
+                id3v2Frame = New ID3v240Lib.ID3v240.AttachedPicture()
             Case "General encapsulated object"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.GeneralEncapsulatedObject()
+                id3v2Frame = New ID3v240Lib.ID3v240.GeneralEncapsulatedObject()
             Case "Play counter"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.PlayCounter()
+                id3v2Frame = New ID3v240Lib.ID3v240.PlayCounter()
             Case "Popularimeter"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.Popularimeter()
+                id3v2Frame = New ID3v240Lib.ID3v240.Popularimeter()
             Case "Recommended buffer size"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.RecommendedBufferSize()
+                id3v2Frame = New ID3v240Lib.ID3v240.RecommendedBufferSize()
             Case "Audio encryption"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.AudioEncryption()
+                id3v2Frame = New ID3v240Lib.ID3v240.AudioEncryption()
             Case "Linked information"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.LinkedInformation()
+                id3v2Frame = New ID3v240Lib.ID3v240.LinkedInformation()
             Case "Position synchronisation frame"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.PositionSynchronisationFrame()
+                id3v2Frame = New ID3v240Lib.ID3v240.PositionSynchronisationFrame()
             Case "Terms of use"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.TermsOfUseFrame()
+                id3v2Frame = New ID3v240Lib.ID3v240.TermsOfUseFrame()
             Case "Ownership frame"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.OwnershipFrame()
+                id3v2Frame = New ID3v240Lib.ID3v240.OwnershipFrame()
             Case "Commercial frame"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.CommercialFrame()
+                id3v2Frame = New ID3v240Lib.ID3v240.CommercialFrame()
             Case "Encryption method registration"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.EncryptionMethodRegistration()
+                id3v2Frame = New ID3v240Lib.ID3v240.EncryptionMethodRegistration()
             Case "Group identification registration"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.GroupIdentificationRegistration()
+                id3v2Frame = New ID3v240Lib.ID3v240.GroupIdentificationRegistration()
             Case "Private frame"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.PrivateFrame()
+                id3v2Frame = New ID3v240Lib.ID3v240.PrivateFrame()
             Case "Signature frame"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.SignatureFrame()
+                id3v2Frame = New ID3v240Lib.ID3v240.SignatureFrame()
             Case "Seek frame"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.SeekFrame()
+                id3v2Frame = New ID3v240Lib.ID3v240.SeekFrame()
             Case "Audio seek point index"
-                id3v2FrameTreeNode = New ID3v240Lib.ID3v240.AudioSeekPointIndex()
+                id3v2Frame = New ID3v240Lib.ID3v240.AudioSeekPointIndex()
             ' Frame stays Nothing so that the code below sets _TreeNode to Nothing and does not
             ' keep the previous selection.
             Case Else
-                id3v2FrameTreeNode = Nothing
+                id3v2Frame = Nothing
         End Select
 
-        If id3v2FrameTreeNode Is Nothing Then
+        If id3v2Frame Is Nothing Then
             _TreeNode = Nothing
         Else
             ' The clone is detached from TreeView1 and can be added to another tree. SelectedNode
             ' is the node just selected, since this is reached only from AfterSelect.
             _TreeNode = DirectCast(TreeView1.SelectedNode.Clone, TreeNode)
             ' Only the clone carries the frame. The node in TreeView1 is left with an empty Tag.
-            _TreeNode.Tag = id3v2FrameTreeNode
+            _TreeNode.Tag = id3v2Frame
         End If
 
     End Sub
