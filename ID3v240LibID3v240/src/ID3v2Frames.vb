@@ -1,5 +1,3 @@
-Imports ID3v240Lib.ID3v240.Enumerations
-
 ''' <summary>
 ''' The frames of a tag, in file order. Each frame added knows this collection, so its Remove
 ''' takes it out.

@@ -1,5 +1,4 @@
 Imports System.Drawing
-Imports ID3v240Lib.ID3v240.Enumerations
 
 ' Frame classes for the ID3v2.4.0 frames
 ' "Miscellaneous frames" section
