@@ -22,7 +22,7 @@ Friend Class ID3v2BodyReader
         Dim _ID3v2Frames As New ID3v2Frames()
         ' The only exit is a ReadFrameIDException from the header read. Any other exception
         ' propagates to the caller, and the frames gathered so far are lost.
-        While 1
+        While True
             'Reader.
             Dim _MemoryStream = _BinaryReader.ReadFrameHeader()
             Dim _FrameHeaderReader = New FrameHeaderReader(_MemoryStream)
